@@ -78,7 +78,7 @@ Public Class ClassProgress
     ''' gives 25 + 12.5 = 37.5. Returns the text unchanged.
     ''' </summary>
     Public Shared Function zpracProgress(ByVal fazevypoctu As String, ByVal procenta As Double, ByVal text As String, _
-        ByRef ukprogressbar, ByRef uklabel, ByRef uklabelt, ByVal logfile As String, ByVal starttime As Date, ByVal prglognm As String) As String
+        ByRef ukprogressbar As Object, ByRef uklabel As Object, ByRef uklabelt As Object, ByVal logfile As String, ByVal starttime As Date, ByVal prglognm As String) As String
         ' Errors never reach the caller. A failing statement is skipped and the remaining steps
         ' still run.
         On Error Resume Next

@@ -59,7 +59,7 @@ Partial Public Class FrmMain
         End If
 
         Show()
-        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "spouštění programu", ProgressUk, LblUk, LblUkT, , starttime, CStr(prgname))
+        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "spouštění programu", ProgressUk, LblUk, LblUkT, "", starttime, CStr(prgname))
 
         If UBound(Parametry) >= 1 Then Parametry(1) = Replace(Parametry(1), """", "")
         If UBound(Parametry) >= 4 Then
@@ -191,11 +191,11 @@ LabNacitatparametry:
 
         ' kontrola, zda nedošlo k žádosti o ukončení
         If ukoncit Then GoTo Err_Handler
-        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "parametry modulu načteny", ProgressUk, LblUk, LblUkT, , starttime, CStr(prgname))
+        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "parametry modulu načteny", ProgressUk, LblUk, LblUkT, "", starttime, CStr(prgname))
 
         ' zalogování výsledku parametrů modulu 
         If ukoncit Then GoTo Err_Handler
-        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "zpracování parametrů", ProgressUk, LblUk, LblUkT, , starttime, CStr(prgname))
+        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "zpracování parametrů", ProgressUk, LblUk, LblUkT, "", starttime, CStr(prgname))
 
         ' kontrola existence adresáře s hlavní úlohou 
         adresarvar = Parametry(1)
@@ -274,7 +274,7 @@ LabNacitatparametry:
         End If
 
         ' zalogování výsledku parametrů modulu 
-        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "načítání konfigurace cfg", ProgressUk, LblUk, LblUkT, , starttime, CStr(prgname))
+        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "načítání konfigurace cfg", ProgressUk, LblUk, LblUkT, "", starttime, CStr(prgname))
 
         ' The second bound of -1 makes the arrays empty, so the first ReDim Preserve creates
         ' record 0. Only the last dimension can grow with Preserve, so records run along dimension
@@ -467,7 +467,7 @@ LabNacitatparametry:
 
         ' zalogování výsledku parametrů modulu 
         If ukoncit Then GoTo Err_Handler
-        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "zápis do log souboru", ProgressUk, LblUk, LblUkT, , starttime, CStr(prgname))
+        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "zápis do log souboru", ProgressUk, LblUk, LblUkT, "", starttime, CStr(prgname))
         logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "verze: " & prgfullname & " " & prgverze, ProgressUk, LblUk, LblUkT, souborlog, starttime, CStr(prgname))
 
         logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "začátek zpracování", ProgressUk, LblUk, LblUkT, souborlog, starttime, CStr(prgname))

@@ -237,12 +237,12 @@ Partial Public Class FrmMain
 			myarr = Split(klicsouborustr, ";")
 			
 			For radek = 0 To UBound(strnazvysloupcuu1, 2) Step 1
-				For row = poctenyprvek To UBound(strnazvysloupcuu2, 2) Step 1
+				For row = Math.Min(poctenyprvek, UBound(strnazvysloupcuu2, 2)) To UBound(strnazvysloupcuu2, 2) Step 1
 					nasiel = True
 					For klicidx = 0 To UBound(myarr) Step 1
 						' On a key mismatch the scan moves to the next record of file 2. Only at
 						' the last record of file 2 does it fall through with nasiel False.
-						If strnazvysloupcuu1(klicidx, radek) <> strnazvysloupcuu2(klicidx, row) Then
+						If strnazvysloupcuu1(myarr(klicidx), radek) <> strnazvysloupcuu2(myarr(klicidx), row) Then
 							nasiel = False
 							If row < UBound(strnazvysloupcuu2, 2) Then
 								GoTo nalezen
@@ -251,7 +251,7 @@ Partial Public Class FrmMain
 					Next 
 					' Rows of file 2 never marked here are reported later as present only in file
 					' 2.
-					myarr2(row) = "OK"
+					If nasiel = True Then myarr2(row) = "OK"
 					
 					If nasiel = True Then
 						poctenyprvek = row + 1
