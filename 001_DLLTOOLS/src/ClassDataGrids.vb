@@ -1,5 +1,5 @@
 Public Class ClassDataGrids
-    Public Shared Function raditDataGrid(ByRef dg As DataGridView, ByVal sloupce As String, ByVal typy As String, ByVal smer As String, ByRef ukazatel As Object)
+    Public Shared Function raditDataGrid(ByRef dg As DataGridView, ByVal sloupce As String, ByVal typy As String, ByVal smer As String, Optional ByRef ukazatel As Object = Nothing)
         On Error GoTo ErrorHandler
         Dim sloupec, i, j
         sloupec = dg.CurrentCell.ColumnIndex
