@@ -71,6 +71,10 @@ Public Class UiTests
             Assert.Contains("STAV#NOVAULOHA", info)
             Assert.Equal("Nová úloha", Ctl(Of TextBox)(main, "TxtUlohaStav").Text)
             Assert.Equal("ID;NAZEV;HODNOTA", File.ReadAllLines(Path.Combine(app, "data", "NOVA", "vud.txt"))(0))
+            ' The edit lock (uilocks N) followed the selection from UKAZKA to the new task.
+            Assert.Equal("A", Modul.GetField("aktivace").GetValue(Nothing))
+            Dim locks As FileStream() = Modul.GetField("fslock").GetValue(Nothing)
+            Assert.Equal({"NOVA"}, locks.Select(Function(l) Path.GetFileName(Path.GetDirectoryName(l.Name.Replace("\", "/")))))
         Finally
             main.Close()
         End Try
