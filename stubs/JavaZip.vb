@@ -118,9 +118,10 @@ Namespace Global.java.util.zip
             archive = New ZipArchive(output.stream, ZipArchiveMode.Create, True)
         End Sub
 
+        ''' <summary>Zip entry names use "/" between folders, whatever separator the caller gives.</summary>
         Public Sub putNextEntry(ByVal e As ZipEntry)
             closeEntry()
-            current = archive.CreateEntry(e.getName()).Open()
+            current = archive.CreateEntry(e.getName().Replace("\", "/")).Open()
         End Sub
 
         Public Sub write(ByVal b As SByte(), ByVal off As Integer, ByVal len As Integer)

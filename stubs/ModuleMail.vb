@@ -28,9 +28,9 @@ Public Module ModuleMail
                 eml.Append("--" & boundary & vbCrLf & "Content-Type: text/plain; charset=utf-8" & vbCrLf & "Content-Transfer-Encoding: base64" & vbCrLf & vbCrLf)
                 eml.Append(Convert.ToBase64String(Encoding.UTF8.GetBytes(body), Base64FormattingOptions.InsertLineBreaks) & vbCrLf)
                 For Each a In attachments
-                    Dim name = encodeWord(Path.GetFileName(a))
-                    eml.Append("--" & boundary & vbCrLf & "Content-Type: application/octet-stream; name=""" & name & """" & vbCrLf)
-                    eml.Append("Content-Transfer-Encoding: base64" & vbCrLf & "Content-Disposition: attachment; filename=""" & name & """" & vbCrLf & vbCrLf)
+                    Dim name = Path.GetFileName(a)
+                    eml.Append("--" & boundary & vbCrLf & "Content-Type: application/octet-stream; name=""" & encodeWord(name) & """" & vbCrLf)
+                    eml.Append("Content-Transfer-Encoding: base64" & vbCrLf & "Content-Disposition: attachment; filename*=utf-8''" & Uri.EscapeDataString(name) & vbCrLf & vbCrLf)
                     eml.Append(Convert.ToBase64String(File.ReadAllBytes(a), Base64FormattingOptions.InsertLineBreaks) & vbCrLf)
                 Next
                 eml.Append("--" & boundary & "--" & vbCrLf)
