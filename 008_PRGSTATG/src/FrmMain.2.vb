@@ -97,7 +97,7 @@ Partial Public Class FrmMain
 
                 'vysledky pro median
 
-                If medianyn = "Y" And intervalfin = pocetintervalu Then
+                If medianyn = "Y" Then
                     ' A median row for the reservoir is written before its band rows.
                     indexradek = indexradek + 1
                     ' The array grows 1000 columns at a time and is trimmed to the used size after

@@ -26,7 +26,7 @@ Partial Public Class FrmMain
         a = -1
         ReDim vystup(7, -1)
         For uk = 0 To UBound(prfvscas, 2)
-            If uk = 0 Then d = prfvscas(0, uk) : z = prfvscas(2, uk)
+            d = prfvscas(0, uk) : z = prfvscas(2, uk)
             If prfvscas(0, uk) = d And prfvscas(2, uk) = z Then
                 If IsNumeric(prfvscas(22, uk)) Then
                     pocet = pocet + 1
@@ -36,7 +36,7 @@ Partial Public Class FrmMain
                 End If
             End If
 
-            If prfvscas(0, uk) <> d Or prfvscas(2, uk) <> z Or uk = UBound(prfvscas, 2) Then
+            If uk = UBound(prfvscas, 2) OrElse (prfvscas(0, uk + 1) <> d Or prfvscas(2, uk + 1) <> z) Then
                 ' A group with no numeric values writes no rows.
                 If pocet > 0 Then
                     dfa = suma / pocet

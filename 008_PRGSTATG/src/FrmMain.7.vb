@@ -135,21 +135,21 @@ Partial Public Class FrmMain
         OdecetKotyHladiny = flX
     End Function
 
-    Private Sub LblUk_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LblUk_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LblUk.TextChanged
         Application.DoEvents()
         Me.Refresh()
     End Sub
 
-    Private Sub LblUkN_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LblUkN_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LblUkN.TextChanged
         Application.DoEvents()
         Me.Refresh()
     End Sub
 
-    Private Sub LblMin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LblMin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LblMin.Click
         Me.WindowState = System.Windows.Forms.FormWindowState.Minimized
     End Sub
 
-    Private Sub LblClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LblClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LblClose.Click
         Me.Close()
     End Sub
 
@@ -157,7 +157,7 @@ Partial Public Class FrmMain
     Dim mousex As Integer
     Dim mousey As Integer
 
-    Private Sub LblHead_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub LblHead_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LblHead.MouseDown
         drag = True  'Sets drag variable
         ' The cursor offset inside the form is kept so the form does not jump when the drag
         ' starts.
@@ -165,18 +165,18 @@ Partial Public Class FrmMain
         mousey = System.Windows.Forms.Cursor.Position.Y - Me.Top
     End Sub
 
-    Private Sub LblHead_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub LblHead_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LblHead.MouseMove
         If drag Then
             Me.Top = System.Windows.Forms.Cursor.Position.Y - mousey 'Sets y of the mouse and form
             Me.Left = System.Windows.Forms.Cursor.Position.X - mousex
         End If
     End Sub
 
-    Private Sub LblHead_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub LblHead_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LblHead.MouseUp
         drag = False 'Stops the drag sequence when dragged
     End Sub
 
-    Private Sub FrmMain_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FrmMain_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
         LblHead.Text = Me.Text
     End Sub
 End Class

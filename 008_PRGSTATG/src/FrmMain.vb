@@ -91,7 +91,7 @@ Partial Public Class FrmMain
 
             bv = 5 'indikátor bilanční vody
             For j = 0 To pocper - 1 Step 1
-                If obdobi <> "L" Or (obdobi = "L" And prfvscas(2, j) >= typobdLod And prfvscas(2, j) <= typobdLdo) Then
+                If obdobi <> "L" Or (obdobi = "L" And prfvscas(2, i + j) >= typobdLod And prfvscas(2, i + j) <= typobdLdo) Then
                     Qo = j + 1
                     ' Several bv steps can fall within one rank interval, so the loop repeats on
                     ' the same rank until bv moves past it.
