@@ -363,7 +363,7 @@ Partial Public Class FrmMain
                 If odpoved = "YES" Then
                     logtext = ClassProgress.zpracProgress(0, 100, "Ukončení aplikace během výpočtu na žádost uživatele.",
                                          ProgressUk, LblUk, LblUkT, "",
-                                         starttime, "PRGAGREG")
+                                         starttime, prgname)
                     ukoncit = True
                     ' Disabling the form blocks any further clicks after a confirmed stop. The
                     ' window stays open because the close was cancelled above.
