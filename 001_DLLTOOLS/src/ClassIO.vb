@@ -396,13 +396,13 @@ chyba:
             zapsato = False
             radek = pole(polesloupcu(0), j)
             ' A row whose chosen fields are all empty is not written.
-            If pole(polesloupcu(0), j) <> "" Then
+            If CStr(pole(polesloupcu(0), j)) <> "" Then
                 zapsato = True
 
             End If
             For j1 = 1 To UBound(polesloupcu)
                 radek = radek & odd & pole(polesloupcu(j1), j)
-                If pole(polesloupcu(j1), j) <> "" Then
+                If CStr(pole(polesloupcu(j1), j)) <> "" Then
                     zapsato = True
                 End If
             Next
