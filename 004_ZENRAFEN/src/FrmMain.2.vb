@@ -376,6 +376,9 @@ LabNacitatparametry:
             If Not Directory.Exists(adresartmp) Then
                 Directory.CreateDirectory(adresartmp)
             End If
+            If Not Directory.Exists(adresarusr) Then
+                Directory.CreateDirectory(adresarusr)
+            End If
             Dim tmpinf1, tmpinf2 As Object
             tmpinf1 = adresartmp & "\inf1.tmp"
             tmpinf2 = adresartmp & "\inf2.tmp"
@@ -715,7 +718,7 @@ LabNacitatparametry:
 
                 ' test a generování hlavičky pro soubor 
                 For j = 0 To UBound(ulohasoubory, 2)
-                    If ulohasoubory(1, j) = Tabulky(i) Then
+                    If ulohasoubory(6, j) = Tabulky(i) Then
                         If Not File.Exists(CStr(iniradek(i))) Then
                             DLLTOOLS.ClassIO.zapsatHlavicku(CStr(iniradek(i)), odd, "ULOHA" & odd & "ROZDIL_TYP" & odd & ulohasoubory(3, j))
                         End If

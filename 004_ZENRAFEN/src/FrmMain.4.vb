@@ -36,7 +36,7 @@ Partial Public Class FrmMain
         'ziskani zaskrtnutych policek tabulky (8. policko) do pole radky2
         For a = 0 To UBound(ulohasoubory, 2)
             ' The loop does not exit on a match, so the last matching table supplies the flags.
-            If ulohasoubory(1, a) = tabulka Then
+            If ulohasoubory(6, a) = tabulka Then
                 radky2 = Split(ulohasoubory(8, a), ";")
             End If
         Next a

@@ -227,7 +227,7 @@ Partial Public Class FrmMain
                     ProgressUk, _
                     LblUk, _
                     LblUkT, _
-                    "", starttime, "PRGAGREG")
+                    "", starttime, CStr(prgname))
                     ' Even on YES the close stays cancelled. Only ukoncit is raised and the form
                     ' is disabled, so no further input arrives.
                     ukoncit = True
