@@ -87,7 +87,7 @@ Public Class FrmMain
             Else
                 Dim msgres = FrmMsgBox.zprava(Me.Text, "Ukončit aplikaci? " & vbNewLine & "Ukončení aplikace během výpočtu může způsobit porušení konzistence dat!", True, False, "QUESTION")
                 If msgres = "YES" Then
-                    logtext = ClassProgress.zpracProgress(0, 100, "Ukončení aplikace během výpočtu na žádost uživatele.", ProgressUk, LblUk, LblUkT, "", starttime, "PRGAGREG")
+                    logtext = ClassProgress.zpracProgress(0, 100, "Ukončení aplikace během výpočtu na žádost uživatele.", ProgressUk, LblUk, LblUkT, "", starttime, prgname)
                     ukoncit = True
                     Me.Enabled = False
                 End If
@@ -384,6 +384,7 @@ REPEAT:
         End If
 
         soubordef = vtdarr(4)
+        If soubordef = "DEFAULT" Then soubordef = Replace(Application.ExecutablePath, ".exe", ".ldf", , , vbTextCompare)
         Dim cisdef = vtdarr(5)
         If cisdef = "" Then
             logtext = "Chybné parametry volání programu (kód definice nesmí být prázdný) !"
@@ -396,7 +397,9 @@ REPEAT:
         End If
 
         Dim jakysestaveni = vtdarr(7)
-        Dim sestaveniulohy = FrmParams.ListViewSrc.SelectedItems(0).SubItems(2).Text
+        ' Without the dialog, the build is that of the storage's CODE line, read with the .ldf below.
+        Dim sestaveniulohy = ""
+        If k Then sestaveniulohy = FrmParams.ListViewSrc.SelectedItems(0).SubItems(2).Text
 
         If System.IO.File.Exists(souborcfg) = True Then
             FileOpen(1, souborcfg, OpenMode.Input, , )
@@ -470,6 +473,7 @@ REPEAT:
                 ' query or file list.
                 If psplit(0) = "CODE" And psplit(1) = cisdef Then
                     defpren = psplit(6)
+                    If k = False And psplit(2) = tdef Then sestaveniulohy = psplit(3)
                 ElseIf psplit(0) = "DATA" And psplit(1) = cisdef And psplit(2) = tdef And psplit(3) = sestaveniulohy Then
                     ReDim Preserve definice(7, UBound(definice, 2) + 1)
                     For i = 0 To 7
@@ -635,7 +639,7 @@ REPEAT:
             Next j
 
             logtext = ClassProgress.zpracProgress(startproc, 0, "přenos dat tabulky " & definice(4, i) & " (typ  přenosu: " & definice(2, i) & ", úložiště: " & zrdtyp & ", definice: " & definice(6, i) & ")", Nothing, Nothing, Nothing, souborlog, starttime, prgname)
-            msgres = nacistTabulku(definice(2, i), zrdtyp, uzivatel, heslo, dsn, definice(4, i), definice(6, i), cil, FrmParams.TxtData.Text, odd)
+            msgres = nacistTabulku(definice(2, i), zrdtyp, uzivatel, heslo, dsn, definice(4, i), definice(6, i), cil, adresarvar, odd)
             ' "NULL" only raises a warning and the loop continues, but "ERR" aborts the remaining
             ' tables.
             If msgres = "OK" Then
@@ -1011,8 +1015,8 @@ serror:
                             If Not Double.TryParse(cislo, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, hodnota) Then cislo = "'" & Replace(cislo, "'", "''") & "'"
                             ctabpole = ctabpole & cislo
                         ElseIf arrtabpol(i) <> -1 And dotazin(i) = "D" Then
-                            ' Date cells must match the Oracle mask dd.mm.yyyy hh:mi:ss.
-                            ctabpole = ctabpole & "to_date('" & Replace(varr(arrtabpol(i)), "'", "''") & "','dd.mm.yyyy hh:mi:ss')"
+                            ' Date cells must match the Oracle mask dd.mm.yyyy hh24:mi:ss.
+                            ctabpole = ctabpole & "to_date('" & Replace(varr(arrtabpol(i)), "'", "''") & "','dd.mm.yyyy hh24:mi:ss')"
                         ElseIf arrtabpol(i) <> -1 And dotazin(i) = "C" Then
                             ctabpole = ctabpole & "'" & Replace(varr(arrtabpol(i)), "'", "''") & "'"
                         Else
