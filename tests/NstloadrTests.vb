@@ -53,8 +53,7 @@ Public Class NstloadrTests
             Dim answered = False
             For i = 1 To 240
                 If p.WaitForExit(500) Then Exit For
-                ' Pressed while the prompt shows: a key sent before it has the focus is lost.
-                If Xdo("search --onlyvisible --name ""^U.*prefix""") <> "" Then Xdo("key Return") : answered = True
+                If Xdo("search --onlyvisible --name ""^U.*prefix""") <> "" Then Xdo("mousemove --window " & WaitFor("^OK$") & " 5 5 click 1") : answered = True
             Next
             If Not p.HasExited Then p.Kill()
             Assert.True(answered And p.HasExited, "the prefix prompt was not answered")
