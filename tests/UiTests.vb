@@ -6,16 +6,16 @@ Imports Xunit
 ' starts from the shipped ui.cfg and prg.cfg, and the module's jobs run as the menus start them.
 ' The module and My.Forms are Friend, so they are reached through reflection.
 Public Class UiTests
-    Private Shared ReadOnly Modul As Type = GetType(UI.FrmMain).Assembly.GetType("UI.ModulePublic")
+    Friend Shared ReadOnly Modul As Type = GetType(UI.FrmMain).Assembly.GetType("UI.ModulePublic")
 
     Private Shared Sub SetField(ByVal name As String, ByVal value As Object)
         Modul.GetField(name).SetValue(Nothing, value)
     End Sub
 
     ''' <summary>Starts FrmMain on a copy of bin/'s ui.cfg, prg.cfg and data, with its own user folder.</summary>
-    Private Shared Function StartUi(ByVal app As String) As Form
+    Friend Shared Function StartUi(ByVal app As String) As Form
         For Each f In {"ui.cfg", "prg.cfg"}
-            File.Copy(Path.Combine(RepoBin, f), Path.Combine(app, f))
+            File.Copy(Path.Combine(RepoBin, f), Path.Combine(app, f), True)
         Next
         My.Computer.FileSystem.CopyDirectory(Path.Combine(RepoBin, "data"), Path.Combine(app, "data"))
         SetField("adresarexe", app)
@@ -31,7 +31,7 @@ Public Class UiTests
         Return main
     End Function
 
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal name As String) As T
+    Friend Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal name As String) As T
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
 

@@ -195,8 +195,8 @@ Partial Public Class FrmMain
 		SaveFileDialog.ShowDialog()
 		souborskopii = SaveFileDialog.FileName
 		' FileName was preset to a bare name, and a cancelled dialog leaves it unchanged; only a
-		' confirmed choice is a full path with a backslash.
-		If souborskopii <> "" And InStr(souborskopii, "\") > 0 Then
+		' confirmed choice is a full path with a directory separator.
+		If souborskopii <> "" And InStr(souborskopii, Path.DirectorySeparatorChar) > 0 Then
 			File.Copy(souborprgcfg, souborskopii, True)
 			zprava(Me.Text, "Soubor s konfiguračními parametry aplikace byl exportován.", False, False, "INFORMATION")
 		End If
@@ -235,7 +235,7 @@ InfoErr:
 		SaveFileDialog.DefaultExt = "cfg"
 		SaveFileDialog.ShowDialog()
 		souborskopii = SaveFileDialog.FileName
-		If souborskopii <> "" And InStr(souborskopii, "\") > 0 Then
+		If souborskopii <> "" And InStr(souborskopii, Path.DirectorySeparatorChar) > 0 Then
 			File.Copy(souboruicfg, souborskopii, True)
 			zprava(Me.Text, "Soubor s lokálními konfiguračními parametry byl exportován.", False, False, "INFORMATION")
 		End If
@@ -281,7 +281,7 @@ InfoErr:
 		SaveFileDialog.FilterIndex = 0
 		SaveFileDialog.ShowDialog()
 		souborskopii = SaveFileDialog.FileName
-		If souborskopii <> "" And InStr(souborskopii, "\") > 0 Then
+		If souborskopii <> "" And InStr(souborskopii, Path.DirectorySeparatorChar) > 0 Then
 			' Copies the log from the variant folder adresarvar, not a path chosen by the user.
 			File.Copy(adresarvar & "\" & fsouborlog, souborskopii, True)
 			zprava(Me.Text, "Soubor s protokolem o řešení úlohy byl exportován.", False, False, "INFORMATION")

@@ -54,6 +54,7 @@ Partial Module ModulePublic
                         Case "@ERR" : fsouborerr = pole(2)
                         Case "@MSG" : fsoubormsg = pole(2)
                         Case "@INFO" : fsouborinfo = pole(2)
+                        Case "@INFOUPD" : fsouborinfoupd = pole(2)
                         Case Else : konfiguraceRadek(ulohasoubory, pole)
                     End Select
                 Case "SESTAVENI" : konfiguraceRadek(sestaveni, pole)

@@ -120,6 +120,9 @@ err_:
       'Spuštění aplikace
       '
       Public Sub spustitAplikaci(ByVal program As String, ByVal parametry As String, ByVal minimalizovatui As Boolean, ByVal cekat As Boolean, ByVal nastavenipozice As Boolean)
+            ' Mono splits the arguments as a POSIX shell does, where "\" escapes the next character;
+            ' doubled, the task paths reach the program as they are.
+            If System.IO.Path.DirectorySeparatorChar = "/" Then parametry = Replace(parametry, "\", "\\")
             Dim proces As Process = System.Diagnostics.Process.Start(program, parametry)
 
             'Nastavení pozice ot okna streantího poocesu ve vztahu k poloze hlavního okna
@@ -383,10 +386,11 @@ err_:
             runstringcfg = Replace(runstringcfg, "*", adresarvar)
 
 
-            ' Without a colon the path is treated as relative to the program directory and is
-            ' quoted so that spaces survive.
+            ' Without a colon the path is treated as relative to the program directory. It stays
+            ' unquoted: Process.Start takes the file apart from its arguments, so spaces survive.
+            ' The system's separator lets Mono find the program's .config beside it.
             If InStr(runstringcfg, ":") = 0 Then
-                  runstringcfg = """" & adresarexe & "\" & runstringcfg & """"
+                  runstringcfg = System.IO.Path.Combine(adresarexe, runstringcfg)
             End If
 
             Return runstringcfg
