@@ -14,14 +14,19 @@ Public Class UiTasksTests
     ''' </summary>
     Private Shared Function Answering(ByVal job As Action, Optional ByVal answer As Func(Of Form, Boolean) = Nothing) As List(Of String)
         Dim messages As New List(Of String)
+        Dim seen As New HashSet(Of Form)
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
+        ' Each form is answered once, from the message loop (a dialog opened by the answer is then
+        ' answered while the timer runs on).
         AddHandler timer.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
-                                       If Not f.Visible OrElse (answer IsNot Nothing AndAlso answer(f)) Then Continue For
-                                       If f.Name = "FrmMsgBox" Then
-                                           messages.Add(UiTests.Ctl(Of Label)(f, "LblMsg").Text)
-                                           UiTests.Ctl(Of Button)(f, "BtnYes").PerformClick()
-                                       End If
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso seen.Add(x)).ToList()
+                                       f.BeginInvoke(New Action(Sub()
+                                                                    If answer IsNot Nothing AndAlso answer(f) Then Return
+                                                                    If f.Name = "FrmMsgBox" Then
+                                                                        messages.Add(UiTests.Ctl(Of Label)(f, "LblMsg").Text)
+                                                                        UiTests.Ctl(Of Button)(f, "BtnYes").PerformClick()
+                                                                    End If
+                                                                End Sub))
                                    Next
                                End Sub
         timer.Start()
@@ -37,8 +42,7 @@ Public Class UiTasksTests
     Private Shared Function PickPath(ByVal dialog As CommonDialog, ByVal f As Form, ByVal target As String) As Boolean
         If f IsNot GetType(CommonDialog).GetField("form", Hidden).GetValue(dialog) Then Return False
         If TypeOf dialog Is FolderBrowserDialog Then
-            Dim tree = GetType(FolderBrowserDialog).GetField("folderBrowserTreeView", Hidden).GetValue(dialog)
-            tree.GetType().GetProperty("SelectedPath", Hidden Or BindingFlags.Public).SetValue(tree, target)
+            CType(dialog, FolderBrowserDialog).SelectedPath = target
             CType(GetType(FolderBrowserDialog).GetField("okButton", Hidden).GetValue(dialog), Button).PerformClick()
         Else
             CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = target
@@ -49,7 +53,12 @@ Public Class UiTasksTests
 
     ''' <summary>A menu item of the main window: a designer item by name, or a prg.cfg item by text.</summary>
     Private Shared Function Item(ByVal main As Form, ByVal name As String, Optional ByVal text As String = Nothing) As ToolStripMenuItem
-        Dim found = CType(UiTests.Ctl(Of MenuStrip)(main, "MenuStrip").Items.Find(name, True)(0), ToolStripMenuItem)
+        Dim items = UiTests.Ctl(Of MenuStrip)(main, "MenuStrip").Items.OfType(Of ToolStripMenuItem).ToList()
+        For i = 0 To Integer.MaxValue
+            If items(i).Name = name Then Exit For
+            items.AddRange(items(i).DropDownItems.OfType(Of ToolStripMenuItem))
+        Next
+        Dim found = items.First(Function(m) m.Name = name)
         If text Is Nothing Then Return found
         Return found.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = text)
     End Function
@@ -78,6 +87,37 @@ Public Class UiTasksTests
 
     Private Shared Function Info(ByVal task As String) As String()
         Return File.ReadAllLines(Path.Combine(task, "uloha.inf"))
+    End Function
+
+    ''' <summary>A dialog component of the main window (FolderBrowserDialog, SaveFileDialog, OpenFileDialog).</summary>
+    Private Shared Function Dialog(ByVal main As Form, ByVal name As String) As CommonDialog
+        Return GetType(UI.FrmMain).GetProperty(name, Hidden).GetValue(main)
+    End Function
+
+    ''' <summary>Answers an input or list message box whose text holds prompt with value.</summary>
+    Private Shared Function Reply(ByVal f As Form, ByVal prompt As String, ByVal value As String) As Boolean
+        If f.Name <> "FrmMsgBox" OrElse Not UiTests.Ctl(Of Label)(f, "LblMsg").Text.Contains(prompt) Then Return False
+        If UiTests.Ctl(Of TextBox)(f, "TxtMsg").Visible Then UiTests.Ctl(Of TextBox)(f, "TxtMsg").Text = value Else UiTests.Ctl(Of ComboBox)(f, "CmbMsg").SelectedItem = value
+        UiTests.Ctl(Of Button)(f, "BtnYes").PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>Optionally types a value into a box, then clicks the button; True.</summary>
+    Private Shared Function Confirm(ByVal button As Button, Optional ByVal box As TextBox = Nothing, Optional ByVal value As String = Nothing) As Boolean
+        If box IsNot Nothing Then box.Text = value
+        button.PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>Checks the named files in FrmFiles and confirms it with its OK label.</summary>
+    Private Shared Function PickFiles(ByVal f As Form, ByVal ParamArray names() As String) As Boolean
+        If f.Name <> "FrmFiles" Then Return False
+        Dim files = UiTests.Ctl(Of CheckedListBox)(f, "ChkLstBoxFiles")
+        For i = 0 To files.Items.Count - 1
+            files.SetItemChecked(i, names.Contains(CStr(files.Items(i))))
+        Next
+        GetType(Control).GetMethod("OnClick", Hidden).Invoke(UiTests.Ctl(Of Label)(f, "LblCloseOk"), {EventArgs.Empty})
+        Return True
     End Function
 
     <Fact>
@@ -145,6 +185,297 @@ Public Class UiTasksTests
             Assert.DoesNotContain(messages, Function(m) m.StartsWith("Chyba při pokusu o spuštění editoru"))
             Assert.Equal("D", UiTests.Modul.GetField("vmTYP").GetValue(Nothing))
             Assert.Equal("VUD", UiTests.Modul.GetField("vmTABLE").GetValue(Nothing))
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CopyRenameAndDeleteATask()
+        Dim app = NewFolder()
+        NewTask(app, "T1", "A;alfa;1" & vbLf)
+        Dim main = StartOn(app, "T1")
+        Try
+            Dim tasks = UiTests.Ctl(Of ListView)(main, "LstVarianta")
+            ' Kopie: FrmKopieUlohy offers the next free name T1_01.
+            Dim messages = Answering(Sub() UiTests.Ctl(Of Button)(main, "BtnUlohaCopy").PerformClick(),
+                                     Function(f) f.Name = "FrmKopieUlohy" AndAlso Confirm(UiTests.Ctl(Of Button)(f, "BtnOk")))
+            Assert.Equal({"Úloha T1_01 byla vytvořena."}, messages)
+            Dim copy = Path.Combine(app, "data", "T1_01")
+            Assert.Equal(File.ReadAllText(Path.Combine(app, "data", "T1", "vud.txt")), File.ReadAllText(Path.Combine(copy, "vud.txt")))
+            Assert.Contains("STAV#NOVAULOHA", Info(copy))
+            Assert.Contains("UI: Založeno na úloze: T1", File.ReadAllText(Path.Combine(copy, "uloha.log")))
+            Assert.Equal("T1_01", tasks.SelectedItems(0).Text)
+
+            ' Přejmenovat/Přesunout: the same dialog takes the new name.
+            messages = Answering(Sub() UiTests.Ctl(Of Button)(main, "BtnUlohaMove").PerformClick(),
+                                 Function(f) f.Name = "FrmKopieUlohy" AndAlso Confirm(UiTests.Ctl(Of Button)(f, "BtnOk"), UiTests.Ctl(Of TextBox)(f, "TextUloha"), "T2"))
+            Assert.Equal({"Úloha ""T1_01"" byla přejmenována." & vbNewLine & "Nový název úlohy je ""T2""."}, messages)
+            Assert.False(Directory.Exists(copy))
+            Assert.Contains("STAV#NOVAULOHA", Info(Path.Combine(app, "data", "T2")))
+            Assert.Equal("T2", tasks.SelectedItems(0).Text)
+
+            ' Smazat, confirmed.
+            messages = Answering(Sub() UiTests.Ctl(Of Button)(main, "BtnUlohaDel").PerformClick())
+            Assert.Equal("Úloha ""T2"" byla odstraněna.", messages(1))
+            Assert.False(Directory.Exists(Path.Combine(app, "data", "T2")))
+            Assert.Equal({"T1", "UKAZKA"}, tasks.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(t) t))
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SaveRefreshAndLockTheSelectedTask()
+        Dim app = NewFolder()
+        Dim task = NewTask(app, "T1", "A;alfa;1" & vbLf)
+        Dim main = StartOn(app, "T1")
+        Try
+            ' Uložit writes the edited fields into the task's info file.
+            UiTests.Ctl(Of TextBox)(main, "TxtUlohaT2").Text = "Labe"
+            Dim messages = Answering(Sub() UiTests.Ctl(Of Button)(main, "BtnUlohaSave").PerformClick())
+            Assert.Equal({"Změny v informacích o úloze byly uloženy."}, messages)
+            Assert.Contains("TEXT2#Labe", Info(task))
+
+            ' Obnovit lists a task folder made meanwhile and keeps the selection.
+            NewTask(app, "T3", "")
+            UiTests.Ctl(Of Button)(main, "BtnUlohaRefresh").PerformClick()
+            Dim tasks = UiTests.Ctl(Of ListView)(main, "LstVarianta")
+            Assert.Contains("T3", tasks.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+            Assert.Equal("T1", tasks.SelectedItems(0).Text)
+
+            ' With UILOCKS Y a selected task starts locked; the lock button unlocks it after the
+            ' question (holding its info file open) and locks it again.
+            UiTests.Modul.GetField("uilocks").SetValue(Nothing, "Y")
+            SelectTask(main, "T1")
+            Assert.Equal("N", UiTests.Modul.GetField("aktivace").GetValue(Nothing))
+            messages = Answering(Sub() UiTests.Ctl(Of Button)(main, "BtnUlohaAkt").PerformClick())
+            Assert.Equal({"Odemknout úlohu pro editaci a výpočty?"}, messages)
+            Assert.Equal("A", UiTests.Modul.GetField("aktivace").GetValue(Nothing))
+            Assert.True(Item(main, "MenuSim").Enabled)
+            Assert.Single(CType(UiTests.Modul.GetField("fslock").GetValue(Nothing), FileStream()))
+            UiTests.Ctl(Of Button)(main, "BtnUlohaAkt").PerformClick()
+            Assert.Equal("N", UiTests.Modul.GetField("aktivace").GetValue(Nothing))
+            Assert.False(Item(main, "MenuSim").Enabled)
+            Assert.Empty(CType(UiTests.Modul.GetField("fslock").GetValue(Nothing), FileStream()))
+            ' Odemknout in the menu does the same.
+            Answering(Sub() Item(main, "MenuUlohaAkt").PerformClick())
+            Assert.Equal("A", UiTests.Modul.GetField("aktivace").GetValue(Nothing))
+        Finally
+            UiTests.Modul.GetField("uilocks").SetValue(Nothing, "N")
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogShowsInTheViewerAndExportsToTheChosenFile()
+        Dim app = NewFolder()
+        Dim task = NewTask(app, "T1", "")
+        File.WriteAllText(Path.Combine(task, "uloha.log"), "Nová úloha" & vbLf & "Výpočet skončil." & vbLf)
+        Dim main = StartOn(app, "T1")
+        Try
+            Dim shown As String = Nothing
+            Answering(Sub() UiTests.Ctl(Of Button)(main, "BtnUlohaLog").PerformClick(),
+                      Function(f)
+                          If f.Name <> "FrmFileView" Then Return False
+                          shown = f.Text & ": " & UiTests.Ctl(Of TextBox)(f, "TextView").Text
+                          f.Close()
+                          Return True
+                      End Function)
+            Assert.Equal("Protokol o řešení: Nová úloha" & vbCrLf & "Výpočet skončil." & vbCrLf, shown)
+
+            ' Export protokolu copies it to the file picked in the save dialog.
+            Dim target = Path.Combine(NewFolder(), "T1.log")
+            Dim messages = Answering(Sub() Item(main, "MenuUlohaExpimpLog").PerformClick(), Function(f) PickPath(Dialog(main, "SaveFileDialog"), f, target))
+            Assert.Equal({"Soubor s protokolem o řešení úlohy byl exportován."}, messages)
+            Assert.Equal(File.ReadAllText(Path.Combine(task, "uloha.log")), File.ReadAllText(target))
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExportAndImportThroughAFolderAndAZip()
+        Dim app = NewFolder()
+        NewTask(app, "T1", "A;alfa;1" & vbLf)
+        Dim main = StartOn(app, "T1")
+        Try
+            Dim out = NewFolder()
+            Dim messages = Answering(Sub() Item(main, "MenuUlohaExpimpExp").PerformClick(), Function(f) PickPath(Dialog(main, "FolderBrowserDialog"), f, out))
+            Assert.Equal("Úloha ""T1"" byla exportována" & vbCrLf & "jako ""T1"".", messages.Last())
+            Assert.Equal("ID;NAZEV;HODNOTA" & vbLf & "A;alfa;1" & vbLf, File.ReadAllText(Path.Combine(out, "T1", "vud.txt")))
+
+            messages = Answering(Sub() Item(main, "MenuUlohaExpimpImp").PerformClick(),
+                                 Function(f) PickPath(Dialog(main, "FolderBrowserDialog"), f, Path.Combine(out, "T1")) OrElse Reply(f, "jako:", "T1DIR"))
+            Assert.Equal("Úloha ""T1"" byla importována" & vbCrLf & "jako ""T1DIR"".", messages.Last())
+            Assert.Contains("TEXT1#Úloha T1", Info(Path.Combine(app, "data", "T1DIR")))
+
+            Dim zip = Path.Combine(out, "T1.zip")
+            SelectTask(main, "T1")
+            messages = Answering(Sub() Item(main, "MenuUlohaExpimpExp").PerformClick(),
+                                 Function(f) Reply(f, "do:", "Soubor zip") OrElse PickPath(Dialog(main, "SaveFileDialog"), f, zip))
+            Assert.Equal("Úloha ""T1"" byla exportována" & vbCrLf & "jako ""T1"".", messages.Last())
+            Assert.True(File.Exists(zip))
+
+            messages = Answering(Sub() Item(main, "MenuUlohaExpimpImp").PerformClick(),
+                                 Function(f) Reply(f, "z:", "Soubor zip") OrElse PickPath(Dialog(main, "OpenFileDialog"), f, zip) OrElse Reply(f, "jako:", "T1ZIP"))
+            Assert.Equal("Úloha ""T1"" byla importována" & vbCrLf & "jako ""T1ZIP"".", messages.Last())
+            Assert.Equal("ID;NAZEV;HODNOTA" & vbLf & "A;alfa;1" & vbLf, File.ReadAllText(Path.Combine(app, "data", "T1ZIP", "vud.txt")))
+            Assert.Equal({"T1", "T1DIR", "T1ZIP", "UKAZKA"}, UiTests.Ctl(Of ListView)(main, "LstVarianta").Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(t) t))
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UpdateSetCarriesChosenFilesAndTextsIntoAnotherTask()
+        Dim app = NewFolder()
+        NewTask(app, "T1", "A;alfa;1" & vbLf)
+        Dim target = NewTask(app, "T2", "B;beta;2" & vbLf)
+        Dim main = StartOn(app, "T1")
+        Try
+            Dim out = NewFolder()
+            Dim messages = Answering(Sub() Item(main, "MenuUlohaExpimpUpdExp").PerformClick(),
+                                     Function(f) Reply(f, "jako:", "SADA") OrElse PickPath(Dialog(main, "FolderBrowserDialog"), f, out) OrElse PickFiles(f, "vud.txt"))
+            Assert.Equal("Aktualizační sada dat ""SADA"" byla vytvořena.", messages.Last())
+            Dim upd = File.ReadAllLines(Path.Combine(out, "SADA", "uloha.upd"))
+            Assert.Equal({"ULOHA_ID#SADA", "SESTAVENI#STD"}, upd.Take(2))
+            Assert.Contains("UPDATE#REWRITEFILES", upd)
+            Assert.Contains("TEXT1#+Úloha T1", upd)
+            Assert.False(File.Exists(Path.Combine(out, "SADA", "uloha.inf")))
+
+            SelectTask(main, "T2")
+            messages = Answering(Sub() Item(main, "MenuUlohaExpimpUpdImp").PerformClick(), Function(f) PickPath(Dialog(main, "FolderBrowserDialog"), f, Path.Combine(out, "SADA")))
+            Assert.Equal("Data úlohy ""T2"" byla aktualizována/doplněna daty.", messages.Last())
+            Assert.Equal("ID;NAZEV;HODNOTA" & vbLf & "A;alfa;1" & vbLf, File.ReadAllText(Path.Combine(target, "vud.txt")))
+            Assert.Contains("TEXT1#Úloha T2 + Úloha T1", Info(target))
+            Assert.False(File.Exists(Path.Combine(target, "uloha.upd")))
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MailHandsTheChosenFilesToTheMailStandIn()
+        Dim app = NewFolder()
+        NewTask(app, "T1", "A;alfa;1" & vbLf)
+        Dim mail = NewFolder()
+        Environment.SetEnvironmentVariable("VSTOOLS_MAILDIR", mail)
+        Dim main = StartOn(app, "T1")
+        Try
+            Dim messages = Answering(Sub() Item(main, "MenuUlohaMail").PerformClick(), Function(f) PickFiles(f, "vud.txt", "uloha.inf"))
+            Assert.Empty(messages)
+            Dim eml = File.ReadAllText(Directory.GetFiles(mail, "*.eml").Single())
+            Assert.Contains("filename*=utf-8''vud.txt", eml)
+            Assert.Contains("filename*=utf-8''uloha.inf", eml)
+            Assert.DoesNotContain("uloha.log", eml)
+            Assert.Contains("Subject: =?utf-8?B?" & Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("STD - úloha: T1")) & "?=", eml)
+        Finally
+            Environment.SetEnvironmentVariable("VSTOOLS_MAILDIR", Nothing)
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CompareCountsTheDifferingRecords()
+        Dim app = NewFolder()
+        NewTask(app, "T1", "A;alfa;1" & vbLf & "B;beta;2" & vbLf)
+        NewTask(app, "T2", "A;alfa;1" & vbLf & "B;beta;3" & vbLf & "C;gama;4" & vbLf)
+        Dim main = StartOn(app, "T1")
+        Try
+            UiTests.Modul.GetField("souborcomp").SetValue(Nothing, app & "\usr\compare.tmp")
+            Dim report As String = Nothing
+            Dim messages = Answering(Sub() Item(main, "MenuUlohaComp").PerformClick(),
+                                     Function(f)
+                                         If f.Name = "FrmCompare" Then
+                                             UiTests.Ctl(Of ComboBox)(f, "CmbUloha").SelectedItem = "T2"
+                                             UiTests.Ctl(Of Button)(f, "BtnOk").PerformClick()
+                                         ElseIf f.Name = "FrmFileView" Then
+                                             report = UiTests.Ctl(Of TextBox)(f, "TextView").Text
+                                             f.Close()
+                                         Else
+                                             Return False
+                                         End If
+                                         Return True
+                                     End Function)
+            Assert.Equal({"Porovnání úloh bylo dokončeno." & vbCrLf & vbCrLf & "Porovnáno celkem 1 tabulek, nalezeno 2 rozdílných záznamů v 1 tabulkách (0 chyb)."}, messages)
+            Assert.Contains("Úloha 2: " & app & "\data\T2", report)
+            Assert.Contains("Tabulka: VUD", report)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CheckReportsAndStandardizeRepairsTheTableStructure()
+        Dim app = NewFolder()
+        Dim task = NewTask(app, "T1", "")
+        File.WriteAllText(Path.Combine(task, "vud.txt"), "ID;NAZEV;X" & vbLf & "A;alfa;x" & vbLf)
+        Dim main = StartOn(app, "T1")
+        Try
+            Dim messages = Answering(Sub() Item(main, "MenuUlohaCheck").PerformClick())
+            Assert.StartsWith("Kontrola struktury tabulek byla dokončena.", messages.Single())
+            Dim log = File.ReadAllText(Path.Combine(task, "uloha.log"))
+            Assert.Contains("chybějící sloupec k doplnění: HODNOTA", log)
+            Assert.Contains("nedefinovaný sloupec k odstranění: X", log)
+            Assert.Contains("(celkem nalezeno 2 chyb v 1 tabulkách)", log)
+            Assert.Equal("ID;NAZEV;X" & vbLf & "A;alfa;x" & vbLf, File.ReadAllText(Path.Combine(task, "vud.txt")))
+
+            ' Standardizovat asks twice, then rewrites the table by the data model.
+            messages = Answering(Sub() Item(main, "MenuUlohaStd").PerformClick())
+            Assert.StartsWith("Standardizace struktury tabulek byla dokončena.", messages.Last())
+            Assert.Equal({"ID;NAZEV;HODNOTA", "A;alfa;"}, File.ReadAllLines(Path.Combine(task, "vud.txt")))
+            Assert.Contains("STAV#OK", Info(task))
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SwitchingTheBuildAndConvertingATaskToIt()
+        Dim app = NewFolder()
+        Dim task = NewTask(app, "T1", "A;alfa;1" & vbLf)
+        Dim main = StartOn(app, "T1")
+        Try
+            ' A second build that uses the same table, allowed in ui.cfg.
+            File.WriteAllText(Path.Combine(app, "ui.cfg"), File.ReadAllText(Path.Combine(app, "ui.cfg")).Replace("UIMODE#STD", "UIMODE#STD;ALT"))
+            File.AppendAllText(Path.Combine(app, "prg.cfg"), "SESTAVENI#ALT#Jiné sestavení##20160101#N#N#N#N#" & vbLf & "ULOHACOPYCOMPARE#ALT#VUD#I;I;I#Vodní díla#Y;Y;N#" & vbLf)
+            UiTests.Modul.GetMethod("konfiguraceNacist").Invoke(Nothing, {True, True, ""})
+            Dim builds = Item(main, "MenuSestaveni")
+            Assert.Equal({"Standardní sestavení (STD)", "Jiné sestavení (ALT)"}, builds.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+
+            Answering(Sub() builds.DropDownItems(1).PerformClick())
+            Assert.Equal("ALT", UiTests.Modul.GetField("uimode").GetValue(Nothing))
+            Assert.True(CType(Item(main, "MenuSestaveni").DropDownItems(1), ToolStripMenuItem).Checked)
+            Assert.StartsWith("VSTOOLS.UI (sestavení ALT)", main.Text)
+            Assert.Equal("STD", UiTests.Ctl(Of ListView)(main, "LstVarianta").Items.Cast(Of ListViewItem).First(Function(i) i.Text = "T1").Tag)
+
+            ' Převést sestavení turns the STD task into an ALT one, after two confirmations.
+            SelectTask(main, "T1")
+            Dim messages = Answering(Sub() Item(main, "MenuUlohaSestaveni").PerformClick())
+            Assert.Equal("Sestavení úlohy bylo změněno z ""STD"" na ""ALT"".", messages.Last())
+            Assert.Contains("SESTAVENI#ALT", Info(task))
+            Assert.Contains("STAV#NOVAULOHA", Info(task))
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StorageIsAddedAndRemovedWithItsEmptyFolder()
+        Dim app = NewFolder()
+        Dim main = UiTests.StartUi(app)
+        Try
+            Dim storage = NewFolder()
+            Answering(Sub() UiTests.Ctl(Of Button)(main, "BtnUlozisteAdd").PerformClick(), Function(f) PickPath(Dialog(main, "FolderBrowserDialog"), f, storage))
+            Dim storages = UiTests.Ctl(Of ListView)(main, "LstUloziste")
+            Assert.Equal(storage, storages.SelectedItems(0).Text)
+            Assert.Contains("FOLDER#" & storage, File.ReadAllLines(Path.Combine(app, "usr", "ui.set")))
+
+            Dim messages = Answering(Sub() UiTests.Ctl(Of Button)(main, "BtnUlozisteDel").PerformClick())
+            Assert.Equal("Složka """ & storage & """" & vbCrLf & "byla z disku odstaněna.", messages.Last())
+            Assert.False(Directory.Exists(storage))
+            Assert.DoesNotContain("FOLDER#" & storage, File.ReadAllLines(Path.Combine(app, "usr", "ui.set")))
         Finally
             main.Close()
         End Try

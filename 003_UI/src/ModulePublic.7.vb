@@ -453,8 +453,9 @@ Partial Module ModulePublic
                     celkem = celkem + soubor.Length
                     FrmMain.LblUkN.Text = VB.Format(celkem / 1024 / 1024, "# ### ##0.0") & " MB"
                     ' An update never overwrites the protocol, update info or task info of the
-                    ' target task, so those three files stay as they were.
-                    If typ = "IMPUPD" And (LCase(cilsoubor) = LCase(adrtimp & "\" & fsouborlog) Or LCase(cilsoubor) = LCase(adrtimp & "\" & fsouborinfoupd) Or LCase(cilsoubor) = LCase(adrtimp & "\" & fsouborinfo)) Then
+                    ' target task, so those three files stay as they were. They are named with the
+                    ' separator that GetFiles gives.
+                    If typ = "IMPUPD" And (LCase(cilsoubor) = LCase(adrtimp & Path.DirectorySeparatorChar & fsouborlog) Or LCase(cilsoubor) = LCase(adrtimp & Path.DirectorySeparatorChar & fsouborinfoupd) Or LCase(cilsoubor) = LCase(adrtimp & Path.DirectorySeparatorChar & fsouborinfo)) Then
                         ' soubory protokolu a informací o úloze se při aktualizaci dat nepřepisují
                     Else
                         ' přenášejí se pouze soubory vybrané uživatelem
