@@ -121,6 +121,7 @@ Partial Public Class FrmConfig
         PrintLine(1, "UILOCKS#" & CmbUILocks.Text)
         PrintLine(1, "UISTARTDLG#" & CmbUIStartdlg.Text)
         PrintLine(1, "UICOLORVUL#" & CmbUlozisteDef.Text)
+        PrintLine(1, "VMPOCETSLOUPCU#" & vmPOCETSLOUPCU)
         FileClose(1)
 
         FileOpen(1, souborprgcfg, OpenMode.Output)

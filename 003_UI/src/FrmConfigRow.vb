@@ -66,7 +66,9 @@ Public Class FrmConfigRow
         If DGRow.SelectedCells.Count > 0 Then
             ' Count the semicolon-separated parts of the current cell's value, e.g. "a;b;c" gives
             ' 2 + 1 = 3, and a trailing ";" adds an empty part.
-            DGRow.CurrentRow.Cells(2).Value = UBound(Split(DGRow.CurrentCell.Value, ";")) + 1
+            Dim pocet As Integer = UBound(Split(DGRow.CurrentCell.Value, ";")) + 1
+            ' Mono raises this event again for an unchanged value, so only a new count is set.
+            If DGRow.CurrentRow.Cells(2).Value <> pocet Then DGRow.CurrentRow.Cells(2).Value = pocet
         End If
     End Sub
 

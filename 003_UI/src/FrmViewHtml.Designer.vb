@@ -23,7 +23,7 @@ Partial Class FrmViewHtml
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmViewHtml))
-        Me.WBrowser = New System.Windows.Forms.WebBrowser
+        Me.WBrowser = New HtmlBrowser
         Me.WBMenu = New System.Windows.Forms.MenuStrip
         Me.WBMenuSTC = New System.Windows.Forms.ToolStripMenuItem
         Me.WBMenuC = New System.Windows.Forms.ToolStripMenuItem
@@ -505,7 +505,7 @@ Partial Class FrmViewHtml
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents WBrowser As System.Windows.Forms.WebBrowser
+    Friend WithEvents WBrowser As HtmlBrowser
     Friend WithEvents WBMenu As System.Windows.Forms.MenuStrip
     Friend WithEvents WBMenuTisk As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents WBMenuS As System.Windows.Forms.ToolStripMenuItem

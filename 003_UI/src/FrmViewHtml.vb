@@ -159,6 +159,7 @@ Public Class FrmViewHtml
         Dim prompt As Object
 
         prompt = InputBox("Nastavit filtr dat (budou vybrány všechny záznamy obshující zadaný řetězec):", "Filtr", prompt)
+        WBMenuDFiltr.Text = prompt
         ' Red marks a non-empty filter and black marks none.
         If prompt <> "" Then
             Me.WBMenuDInfo.ForeColor = Color.Red

@@ -951,8 +951,8 @@ Partial Module ModulePublic
 
 
                                         liy.Text = pomocny(6) & vbNewLine & pomocny(5) & Space(100)
-                                        ' The tag holds the table name from field 6.
-                                        liy.Tag = pomocny(6)
+                                        ' The tag holds the file id from field 1, which the data view matches.
+                                        liy.Tag = pomocny(1)
                                         liy.ToolTipText = pomocny(6) & vbNewLine & pomocny(5)
                                         liy.UseItemStyleForSubItems = True
 
