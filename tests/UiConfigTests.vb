@@ -27,6 +27,11 @@ Partial Public Class UiTests
         Return items.First(Function(i) i.Name = name)
     End Function
 
+    ''' <summary>The page that the data model view shows.</summary>
+    Private Shared Function Page() As String
+        Return Ctl(Of UI.HtmlBrowser)(DefaultForm("FrmViewHtml"), "WBrowser").DocumentText
+    End Function
+
     ''' <summary>Calls answer for every visible form every 100 ms while the job runs.</summary>
     Private Shared Function Answering(ByVal answer As Action(Of Form)) As Timer
         Dim timer As New Timer With {.Interval = 100}
@@ -87,6 +92,10 @@ Partial Public Class UiTests
 
             Assert.Contains("FILE#VUD#vud.txt#ID;NAZEV;HODNOTA;POZNAMKA#C;C;N#Vodní díla#VUD#Identifikátor;Název;Hodnota#Y;N;N###", File.ReadAllLines(Path.Combine(app, "prg.cfg")))
             Assert.Equal({"UIMODE#STD", "UIADMIN#N", "UILOCKS#N", "UISTARTDLG#N", "UICOLORVUL#Y", "VMPOCETSLOUPCU#3"}, File.ReadAllLines(Path.Combine(app, "ui.cfg")))
+            ' Its data-model buttons show the model of the saved configuration.
+            Ctl(Of Button)(config, "BtnDMT").PerformClick()
+            Assert.Contains("<TD WIDTH=""150"">POZNAMKA", Page())
+            DefaultForm("FrmViewHtml").Close()
             ' Closing the saved configuration reloads it.
             config.Close()
             Dim tables As Object(,) = Modul.GetField("ulohasoubory").GetValue(Nothing)
@@ -109,30 +118,29 @@ Partial Public Class UiTests
         Try
             CType(Item(main, "MenuAdminDAT"), ToolStripMenuItem).PerformClick()
             Dim view = DefaultForm("FrmViewHtml")
-            Dim page = Function() CStr(view.Controls.Find("WBrowser", True)(0).GetType().GetProperty("DocumentText").GetValue(view.Controls.Find("WBrowser", True)(0)))
-            Assert.Contains("VODNI_DILA", page())
+            Assert.Contains("VODNI_DILA", Page())
             Dim list = Ctl(Of ListView)(view, "ListViewData")
             Assert.Equal("VUD", list.Items(0).Tag)
 
             ' A click on the table shows its first page of 1000 rows.
             list.Items(0).Selected = True
             Raise(view, "ListViewData_MouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-            Assert.Contains("<TD>D0001", page())
-            Assert.DoesNotContain("<TD>D1001", page())
+            Assert.Contains("<TD>D0001", Page())
+            Assert.DoesNotContain("<TD>D1001", Page())
             Assert.Equal("2500 záznamů", Item(view, "WBMenuDInfo").Text)
             Assert.Equal("1/3", Item(view, "WBMenuDNum").Text)
             CType(Item(view, "WBMenuDNext"), ToolStripMenuItem).PerformClick()
-            Assert.Contains("<TD>D1001", page())
+            Assert.Contains("<TD>D1001", Page())
             Assert.Equal("2/3", Item(view, "WBMenuDNum").Text)
             CType(Item(view, "WBMenuDLast"), ToolStripMenuItem).PerformClick()
-            Assert.Contains("<TD>D2500", page())
+            Assert.Contains("<TD>D2500", Page())
             Assert.Equal("3/3", Item(view, "WBMenuDNum").Text)
 
             ' The filter "column:text" keeps the matching rows.
             Item(view, "WBMenuDFiltr").Text = "1:D24"
             CType(Item(view, "WBMenuDDo"), ToolStripMenuItem).PerformClick()
-            Assert.Contains("<TD>D2401", page())
-            Assert.DoesNotContain("<TD>D0001", page())
+            Assert.Contains("<TD>D2401", Page())
+            Assert.DoesNotContain("<TD>D0001", Page())
             Assert.Equal("100 záznamů", Item(view, "WBMenuDInfo").Text)
 
             ' The column count of the table overview is chosen from a list and kept in ui.cfg.
