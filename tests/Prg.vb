@@ -6,7 +6,7 @@ Public Module Prg
     Public ReadOnly RepoBin As String = FindBin()
 
     Private Function FindBin() As String
-        Dim d = AppDomain.CurrentDomain.BaseDirectory
+        Dim d = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
         While Not File.Exists(Path.Combine(d, "Directory.Build.props"))
             d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
         End While
