@@ -43,13 +43,9 @@ Public Class NstloadrTests
         Throw New TimeoutException(name)
     End Function
 
-    Private Shared Function Start(ByVal app As String, ByVal ParamArray args() As String) As Process
-        Return Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(app, "NSTLOADR.exe") & """ " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False, .WorkingDirectory = app})
-    End Function
-
     ''' <summary>Runs a transfer in N mode and accepts the prefix that its prompt offers.</summary>
     Private Shared Sub Transfer(ByVal app As String, ByVal task As String, ByVal code As String, ByVal direction As String)
-        Using p = Start(app, task, "N", "N", "DEFAULT", code, direction, "Y")
+        Using p = Start(app, "NSTLOADR.exe", task, "N", "N", "DEFAULT", code, direction, "Y")
             Dim answered = False
             For i = 1 To 240
                 If p.WaitForExit(500) Then Exit For
@@ -99,7 +95,7 @@ Public Class NstloadrTests
                         Next
                         Return File.ReadAllText(ldf)
                     End Function
-        Using p = Start(app, Path.Combine(root, "T1"), "P")
+        Using p = Start(app, "NSTLOADR.exe", Path.Combine(root, "T1"), "P")
             Try
                 WaitFor("Volba parametr")
                 Threading.Thread.Sleep(1000)

@@ -29,12 +29,17 @@ Public Module Prg
         Return dir
     End Function
 
-    ''' <summary>Starts exe with the arguments and waits; returns the exit code.</summary>
-    Public Function Run(ByVal appDir As String, ByVal exe As String, ByVal ParamArray args() As String) As Integer
+    ''' <summary>Starts exe with the arguments, without waiting.</summary>
+    Public Function Start(ByVal appDir As String, ByVal exe As String, ByVal ParamArray args() As String) As Process
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(appDir, exe) & """ " & String.Join(" ", args.Select(Function(a) """" & a & """")))
         psi.UseShellExecute = False
         psi.WorkingDirectory = appDir
-        Using p = Process.Start(psi)
+        Return Process.Start(psi)
+    End Function
+
+    ''' <summary>Starts exe with the arguments and waits; returns the exit code.</summary>
+    Public Function Run(ByVal appDir As String, ByVal exe As String, ByVal ParamArray args() As String) As Integer
+        Using p = Start(appDir, exe, args)
             Assert.True(p.WaitForExit(120000), exe & " did not end")
             Return p.ExitCode
         End Using

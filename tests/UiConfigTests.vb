@@ -19,7 +19,7 @@ Partial Public Class UiTests
     End Sub
 
     ''' <summary>A menu item of the form's menu, at any depth.</summary>
-    Private Shared Function Item(ByVal f As Form, ByVal name As String) As ToolStripItem
+    Friend Shared Function Item(ByVal f As Form, ByVal name As String) As ToolStripItem
         Dim items As IEnumerable(Of ToolStripItem) = f.Controls.OfType(Of MenuStrip).SelectMany(Function(m) m.Items.Cast(Of ToolStripItem)).ToList()
         Do Until items.Any(Function(i) i.Name = name)
             items = items.OfType(Of ToolStripMenuItem).SelectMany(Function(i) i.DropDownItems.Cast(Of ToolStripItem)).ToList()

@@ -53,12 +53,7 @@ Public Class UiTasksTests
 
     ''' <summary>A menu item of the main window: a designer item by name, or a prg.cfg item by text.</summary>
     Private Shared Function Item(ByVal main As Form, ByVal name As String, Optional ByVal text As String = Nothing) As ToolStripMenuItem
-        Dim items = UiTests.Ctl(Of MenuStrip)(main, "MenuStrip").Items.OfType(Of ToolStripMenuItem).ToList()
-        For i = 0 To Integer.MaxValue
-            If items(i).Name = name Then Exit For
-            items.AddRange(items(i).DropDownItems.OfType(Of ToolStripMenuItem))
-        Next
-        Dim found = items.First(Function(m) m.Name = name)
+        Dim found As ToolStripMenuItem = UiTests.Item(main, name)
         If text Is Nothing Then Return found
         Return found.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = text)
     End Function
