@@ -4,14 +4,8 @@ Imports Xunit
 Public Class PrgsijakTests
     ''' <summary>Inputs that the tests leave empty (a header only).</summary>
     Private Shared ReadOnly Prazdne As String() = {"VYMEZ_UZ", "PRF_CASJV", "UTOK_CASJ", "JAK_VST", "JAK_VSTDAT", "UTOK", "SNA_MTDJ", "SNA_MTDJKF", "SUTOK_MTDJ", "SUTOK_MTDJKF", "S_REDP"}
-    ''' <summary>prg.cfg lines of PRGSIJAK's inputs: prf_jev has 82 columns C0..C81, prf_casj 15.</summary>
-    Public Shared ReadOnly Cfg As String =
-        "SEPARATOR#;" & vbLf & "FILE#@LOG#uloha.log" & vbLf & "FILE#@ERR#uloha.err" & vbLf & "FILE#@MSG#uloha.msg" & vbLf &
-        "FILE#PRF_JEV#prf_jev.txt#" & Sloupce(82) & "#" & String.Join(";", Enumerable.Range(0, 82).Select(Function(i) If({62, 68, 69, 71, 72, 73}.Contains(i), "N", "C"))) & vbLf &
-        "FILE#PRF_CASJ#prf_casj.txt#" & Sloupce(15) & "#C;C;N;C;N;C;C;C;C;C;C;C;C;C;N" & vbLf &
-        "FILE#UK_JAK#uk_jak.txt#" & Sloupce(5) & "#C;C;C;C;C" & vbLf &
-        "FILE#UTOK_QV#utok_qv.txt#ID;Q;V#C;N;N" & vbLf &
-        String.Concat(Prazdne.Select(Function(k) "FILE#" & k & "#" & k.ToLower() & ".txt#ID#C" & vbLf))
+    ''' <summary>The shipped prg.cfg, whose FILE lines name PRGSIJAK's inputs: prf_jev has 82 columns C0..C81, prf_casj 15.</summary>
+    Private Shared ReadOnly Cfg As String = Path.Combine(RepoBin, "prg.cfg")
 
     Private Shared Function Sloupce(ByVal n As Integer) As String
         Return String.Join(";", Enumerable.Range(0, n).Select(Function(i) "C" & i))
@@ -50,25 +44,25 @@ Public Class PrgsijakTests
 
     ''' <summary>The task loaded by the driver's own loading code, with Q-V velocities on.</summary>
     Private Shared Function Nactena() As PRGSIJAK.FrmMain
-        Dim cfgdir = NewFolder()
-        File.WriteAllText(Path.Combine(cfgdir, "prg.cfg"), Cfg)
         Dim f As New PRGSIJAK.FrmMain()
-        f.nacistUlohu(Path.Combine(cfgdir, "prg.cfg"), New Object() {"", Uloha(), "N", "N", "N", "N", "Y", "N", "N", "N", "N", "N"})
+        f.nacistUlohu(Cfg, New Object() {"", Uloha(), "N", "N", "N", "N", "Y", "N", "N", "N", "N", "N"})
         Return f
     End Function
 
     <Fact>
-    Public Sub StartInNModeEndsWithoutErr()
-        Dim app = AppFolder(Cfg)
+    Public Sub StartInNModeLoadsTheTaskAndEndsInErrWithoutTheSimulation()
+        Dim app = AppFolder(File.ReadAllText(Cfg))
         Dim task = Uloha()
         Run(app, "PRGSIJAK.exe", task, "N", "N", "N", "N", "Y", "N", "A", "N", "N", "N")
-        Assert.False(File.Exists(Path.Combine(task, "uloha.err")))
-        Assert.Contains("konec zpracování", File.ReadAllText(Path.Combine(task, "uloha.log")))
+        Assert.True(File.Exists(Path.Combine(task, "uloha.err")))
+        Dim log = File.ReadAllText(Path.Combine(task, "uloha.log"))
+        Assert.Contains("načítání UTOK_QV", log)
+        Assert.Contains("Požadovaný výpočet (simulace jakosti vody) není součástí této verze programu !", log)
     End Sub
 
     <Fact>
     Public Sub MissingInputOfAnOptionWritesErr()
-        Dim app = AppFolder(Cfg)
+        Dim app = AppFolder(File.ReadAllText(Cfg))
         Dim task = Uloha()
         Run(app, "PRGSIJAK.exe", task, "N", "N", "N", "N", "N", "N", "N", "N", "N", "Y")
         Assert.True(File.Exists(Path.Combine(task, "uloha.err")))

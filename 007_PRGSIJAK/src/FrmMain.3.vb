@@ -160,39 +160,8 @@ LabNacitatparametry:
         nacistUlohu(souborcfg, Parametry)
 
         If ukoncit Then GoTo Err_Handler
-        logtext = ClassProgress.zpracProgress(startproc, 100, "simulace jakosti vody není součástí této verze programu", ProgressUk, LblUk, LblUkT, souborlog, starttime, prgname)
-
-' Normal ends arrive here. When ukoncit is set, control falls through into Err_Handler.
-Err_Handler_ControlledExit:
-
-        If ukoncit Then
-        Else
-            LblUkN.Text = ""
-            If varovani = False Then
-                logtext = ClassProgress.zpracProgress(startproc, 100, "konec zpracování", ProgressUk, LblUk, LblUkT, souborlog, starttime, prgname)
-            Else
-                logtext = ClassProgress.zpracProgress(startproc, 100, "konec zpracování (zpracování probělo s varovnými zprávami)", ProgressUk, LblUk, LblUkT, souborlog, starttime, prgname)
-            End If
-            ' uzavření souborů
-            FileClose()
-
-            ' kontrola a mazání err souboru 
-            If File.Exists(CStr(souborerr)) Then File.Delete(CStr(souborerr))
-
-            Cursor = Cursors.Default
-            ' Vyvolání message boxu - zpracováno OK 
-            If polepom = "Y" And varovani = False Then
-                FrmMsgBox.zprava(Text, "Zpracování bylo dokončeno.", False, False, "OK")
-                GoTo LabNacitatparametry
-            ElseIf polepom = "Y" Then
-                FrmMsgBox.zprava(Text, "Zpracování bylo dokončeno s varovnými zprávami." & vbCrLf & "Detaily naleznete v souboru protokolu o řešení úlohy.", False, False, "EXCLAMATION")
-                GoTo LabNacitatparametry
-            ElseIf varovani = True And soubormsg <> "" Then
-                File.WriteAllText(CStr(soubormsg), CStr(prgfullname))
-            End If
-            Exit Sub
-
-        End If
+        logtext = "Požadovaný výpočet (simulace jakosti vody) není součástí této verze programu !"
+        GoTo Err_Handler
 
         ' Ošetření chyby 
 Err_Handler:
