@@ -80,6 +80,16 @@ Public Class PrgstatgTests
     End Sub
 
     <Fact>
+    Public Sub PravdepodobnostniPoleHladinInterpolatesFromThePreviousRow()
+        ' 14 levels, 100/14 % apart: P10 falls between rows 1 and 2 (14,29 %, level 13), so it is
+        ' 13 + (14,29 - 10) * (14 - 13) / (14,29 - 7,14) = 13,6.
+        Dim vs = ""
+        For k = 1 To 14 : vs &= Radek("A", 1, "24=" & k) : Next
+        Dim rows = Statg("8=YN", "grafprf", "prfvscas", vs)
+        Assert.Equal({"13,600", "12,200", "9,400", "6,600", "3,800", "2,400", "1,000"}, rows.Select(Function(r) r.Split(";"c)(6)))
+    End Sub
+
+    <Fact>
     Public Sub CasoveRadyMnozstviWriteTheChosenSeriesAndLevels()
         Dim vs = Radek("A", 1, "5=10", "24=100", "35=90") & Radek("A", 2, "5=20", "24=101", "35=91")
         Dim rows = Statg("9=YY" & New String("N"c, 16) & " 17=Y 19=Y", "grafprf", "prfvscas", vs)
@@ -90,7 +100,8 @@ Public Class PrgstatgTests
 
     <Fact>
     Public Sub MesicniVyrobaEnergieKeepsEveryRecordOfEachGroup()
-        Dim vs = Radek("A", 1, "22=10") & Radek("A", 1, "22=20") & Radek("A", 2, "22=30") & Radek("A", 2, "22=40") & Radek("B", 1, "22=50")
+        ' The empty VEL cell of the third record of A's January is left out of the mean.
+        Dim vs = Radek("A", 1, "22=10") & Radek("A", 1, "22=20") & Radek("A", 1) & Radek("A", 2, "22=30") & Radek("A", 2, "22=40") & Radek("B", 1, "22=50")
         Dim rows = Statg("18=Y", "grafprf", "prfvscas", vs)
         Assert.Equal({"MVEL;A;R;MVELPRUM;1;I;15,000;", "MVEL;A;R;MVELMIN;1;I;10,000;", "MVEL;A;R;MVELMAX;1;I;20,000;",
                       "MVEL;A;R;MVELPRUM;2;II;35,000;", "MVEL;A;R;MVELMIN;2;II;30,000;", "MVEL;A;R;MVELMAX;2;II;40,000;",

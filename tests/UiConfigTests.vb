@@ -54,7 +54,8 @@ Partial Public Class UiTests
             config.Show()
             Dim files = Ctl(Of DataGridView)(config, "DGFile")
             Dim codes = Function() files.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("DGFileCol1").Value)).ToArray()
-            Assert.Equal({"@LOG", "@ERR", "@MSG", "@INFO", "@INFOUPD", "@RZ_ULO", "@RZ_TAB", "@RZ_INF", "@RZ_DAT", "VUD", "PRFVSCAS", "NADRZ", "NACHAR", "PRFJEV", "PRFCASJ", "PRFJEVAG", "PRFJEVHLG", "GRAFPRF", "GRAFJPRF", "GRAFJTOK", "GRAFTOK"}, codes())
+            Dim shipped = File.ReadLines(Path.Combine(RepoBin, "prg.cfg")).Where(Function(l) l.StartsWith("FILE#")).Select(Function(l) l.Split("#"c)(1)).ToArray()
+            Assert.Equal(shipped, codes())
             Assert.Equal("STD", Ctl(Of ComboBox)(config, "CmbUIMode").Text)
 
             ' A double-click on the Tabulky tab sorts its rows (acronym, then code).
@@ -62,7 +63,7 @@ Partial Public Class UiTests
             tabs.SelectedTab = tabs.TabPages("TabFile")
             files.CurrentCell = files.Rows(0).Cells(0)
             Raise(config, "TabsConfig_DoubleClick")
-            Assert.Equal({"@ERR", "@INFO", "@INFOUPD", "@LOG", "@MSG", "@RZ_DAT", "@RZ_INF", "@RZ_TAB", "@RZ_ULO", "GRAFJPRF", "GRAFJTOK", "GRAFPRF", "GRAFTOK", "NACHAR", "NADRZ", "PRFCASJ", "PRFJEV", "PRFJEVAG", "PRFJEVHLG", "PRFVSCAS", "VUD"}, codes())
+            Assert.Equal(Split("@ERR,@INFO,@INFOUPD,@LOG,@MSG,@RZ_DAT,@RZ_INF,@RZ_TAB,@RZ_ULO,GRAFJPRF,GRAFJTOK,GRAFPRF,GRAFTOK,JAK_VST,JAK_VSTDAT,NA_MTDJ,NACHAR,NADRZ,OPA_NAD,OPA_UTOK,PRF_CASJ,PRF_CASJV,PRF_JEV,PRFCASJ,PRFJEV,PRFJEVAG,PRFJEVHLG,PRFVSCAS,S_REDP,SNA_MTDJ,SNA_MTDJKF,SUTOK_MTDJ,SUTOK_MTDJKF,UK_JAK,UTOK,UTOK_CASJ,UTOK_MTDJ,UTOK_QV,VUD,VYMEZ_UZ", ","), codes())
 
             ' The user opens the VUD row, opens its column list, adds a fourth column and confirms
             ' both dialogs; the row dialog counts the list's values as it changes.

@@ -17,7 +17,7 @@ Partial Public Class FrmMain
 
     '*** OBECNÉ ***
     Public prgname = "PRGVSTJAK"
-    Public prgverze = "v.20151214"
+    Public prgverze = ""
     Public prgfullname = "VSTOOLS." & prgname
 
     '*** OBECNÉ KONSTANTY ***

@@ -156,8 +156,8 @@ Partial Public Class FrmMain
                             pole(7, pocitadloVK) = ""
                         End If
                     End If
-                    lastkreknaVZ = kreknaVZ
                 End If
+                lastkreknaVZ = kreknaVZ
                 ' The rank rises for every processed row, whether or not a target was hit.
                 pocetklicuvrade = pocetklicuvrade + 1
                 lastvtok = prfvscas(0, i) : lastdatum = prfvscas(2, i)

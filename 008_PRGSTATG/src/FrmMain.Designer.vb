@@ -2,7 +2,7 @@ Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 
     '*** globální parametry ***
-    Public prgname As Object = "PRGSTATG", prgverze As Object = "v.20151214", prgfullname As Object = "VSTOOLS." & prgname
+    Public prgname As Object = "PRGSTATG", prgverze As Object = "", prgfullname As Object = "VSTOOLS." & prgname
     Dim povparams As Object = 20
     Dim adresarexe As Object = Application.StartupPath
     Dim adresarvar As Object = adresarexe & "\data"
