@@ -27,6 +27,7 @@ Public Class HtmlBrowser
         End Get
         Set(ByVal value As String)
             html = value
+            DeselectAll() ' Mono's TextBox fails later on a selection kept over a new Text
             Text = prostyText(value)
         End Set
     End Property

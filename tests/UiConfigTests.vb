@@ -129,6 +129,9 @@ Partial Public Class UiTests
             Assert.DoesNotContain("<TD>D1001", Page())
             Assert.Equal("2500 záznamů", Item(view, "WBMenuDInfo").Text)
             Assert.Equal("1/3", Item(view, "WBMenuDNum").Text)
+            ' Paging keeps going while the user holds a selection in the page.
+            Ctl(Of UI.HtmlBrowser)(view, "WBrowser").Focus()
+            Ctl(Of UI.HtmlBrowser)(view, "WBrowser").SelectAll()
             CType(Item(view, "WBMenuDNext"), ToolStripMenuItem).PerformClick()
             Assert.Contains("<TD>D1001", Page())
             Assert.Equal("2/3", Item(view, "WBMenuDNum").Text)

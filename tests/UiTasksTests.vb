@@ -372,6 +372,30 @@ Public Class UiTasksTests
     End Sub
 
     <Fact>
+    Public Sub NetSettingsRunCaspolOnTheChosenFolder()
+        Dim app = NewFolder()
+        Dim policy = Path.Combine(NewFolder(), "machine.policy")
+        Environment.SetEnvironmentVariable("CASPOL_POLICY", policy)
+        Dim caspol = Path.Combine(Path.GetDirectoryName(RepoBin), "stubs", "caspol")
+        Dim main = UiTests.StartUi(app)
+        Try
+            ' Krok 1 picks the caspol stand-in, Krok 2 the folder, Krok 3 keeps the group "1".
+            Dim messages = Answering(Sub() Item(main, "MenuAdminSettingsNet").PerformClick(),
+                                     Function(f)
+                                         If f.Text = "UI" Then Return Confirm(f.AcceptButton)
+                                         If f.GetType().Name <> "DialogForm" Then Return False
+                                         Dim d As CommonDialog = f.GetType().GetField("owner", Hidden).GetValue(f)
+                                         Return PickPath(d, f, If(TypeOf d Is FolderBrowserDialog, app, caspol))
+                                     End Function)
+            Assert.Equal("Nastavení bylo dokončeno.", messages.Last())
+            Assert.Equal({"1 -url file://" & app & "\* FullTrust"}, File.ReadAllLines(policy))
+        Finally
+            Environment.SetEnvironmentVariable("CASPOL_POLICY", Nothing)
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CompareCountsTheDifferingRecords()
         Dim app = NewFolder()
         NewTask(app, "T1", "A;alfa;1" & vbLf & "B;beta;2" & vbLf)

@@ -338,8 +338,8 @@ InfoErr:
 		Dim server As Object
 		Dim viewer As System.Windows.Forms.OpenFileDialog
 		Dim otevrit As System.Windows.Forms.FolderBrowserDialog
-		' Parent of the System folder, e.g. C:\Windows\System32 gives C:\Windows.
-		i = Directory.GetParent(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System)).FullName
+		' The Windows folder (the parent of System32), e.g. C:\Windows; empty where there is none.
+		i = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Windows)
 		zprava((Me.Text), "Krok 1: Zadejte cestu k ""caspol.exe""...", False, False, "INFORMATION")
 		
 		viewer = New System.Windows.Forms.OpenFileDialog
