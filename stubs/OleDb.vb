@@ -1,7 +1,7 @@
 ' REPLACEMENT: stands in for the four System.Data.OleDb classes that NSTLOADR's database storage
 ' names (OleDbConnection, OleDbCommand, OleDbDataReader, OleDbTransaction). The OLE DB provider for
 ' Oracle (MSDAORA) and an Oracle server can't be had here: the work is handed on to MySqlConnector
-' and a MariaDB server in sql_mode=ORACLE (stubs/nstloadr-db-setup makes the dsn's database, user,
+' and a MariaDB server in sql_mode=ORACLE (stubs/oracle-dsn-setup makes the dsn's database, user,
 ' the dictionary views and TO_DATE). Only the members that FrmMain calls. Built into NSTLOADR as
 ' the namespace NSTLOADR.OleDb, which the code's "OleDb." names reach before System.Data.OleDb.
 ' The dsn of the connection string is the database; the server comes from the appSettings entry

@@ -68,6 +68,20 @@ Public Class NstloadrTests
         Assert.Equal(Vud, File.ReadAllText(Path.Combine(root, "T2", "vud.txt")))
     End Sub
 
+    ''' <summary>N mode with the build check Y: a storage of another build than the task's (uloha.inf) is refused.</summary>
+    <Fact>
+    Public Sub BuildCheckRefusesStorageOfAnotherBuild()
+        Dim root = ""
+        Dim app = Setup("CODE#J1#U#JINE#Složka##P_#" & vbLf & "DATA#J1#U#JINE#VUD#.\store#vud.txt" & vbLf, root)
+        Dim task = Path.Combine(root, "T1")
+        Using p = Start(app, "NSTLOADR.exe", task, "N", "N", "DEFAULT", "J1", "U", "Y")
+            If Not p.WaitForExit(60000) Then p.Kill()
+        End Using
+        Assert.True(File.Exists(Path.Combine(task, "uloha.err")))
+        Assert.Contains("Sestavení konfigurace se neshoduje se sestavením úlohy nebo nejde o platnou úlohu (STD/JINE) !", File.ReadAllText(Path.Combine(task, "uloha.log")))
+        Assert.False(Directory.Exists(Path.Combine(app, "store")))
+    End Sub
+
     ''' <summary>Upload drops and makes the table and inserts the rows, an afternoon time among them;
     ''' download selects them into a task file with its header.</summary>
     <Fact>

@@ -301,6 +301,9 @@ REPEAT:
 
                 End If
 
+                ' Cleared first, so that on a return to the dialog the text changes and its handler reads
+                ' the task's build into ChkSestaveni.Tag again.
+                FrmParams.TxtData.Text = ""
                 FrmParams.TxtData.Text = vvv
                 FrmParams.Tag = souborcfg
                 FrmParams.ShowDialog()
@@ -397,7 +400,8 @@ REPEAT:
         End If
 
         Dim jakysestaveni = vtdarr(7)
-        ' Without the dialog, the build is that of the storage's CODE line, read with the .ldf below.
+        ' Without the dialog, the storage's CODE line (read with the .ldf below) gives the build of its
+        ' DATA lines; the build check then reads the task's own.
         Dim sestaveniulohy = ""
         If k Then sestaveniulohy = FrmParams.ListViewSrc.SelectedItems(0).SubItems(2).Text
 
@@ -498,6 +502,17 @@ REPEAT:
             End If
 
             logtext = ClassProgress.zpracProgress(startproc, 0, "kontrola shody sestavení", ProgressUk, LblUk, LblUkT, "", starttime, prgname)
+            ' Without the dialog the task's build is the first SESTAVENI line of its info file. As in
+            ' the dialog, a storage without a build fits every task.
+            If k = False And definice(3, 0) <> "" And System.IO.File.Exists(souborinf) = True Then
+                sestaveniulohy = ""
+                FileOpen(1, souborinf, OpenMode.Input, , )
+                While EOF(1) = False And sestaveniulohy = ""
+                    Dim psplit As Object = Split(LineInput(1), "#")
+                    If psplit(0) = "SESTAVENI" Then sestaveniulohy = psplit(1)
+                End While
+                FileClose(1)
+            End If
             If sestaveniulohy <> "" And sestaveniulohy <> definice(3, 0) Then
                 logtext = "Sestavení konfigurace se neshoduje se sestavením úlohy nebo nejde o platnou úlohu (" & sestaveniulohy & "/" & definice(3, 0) & ") !"
                 GoTo serror
