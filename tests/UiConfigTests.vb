@@ -142,6 +142,15 @@ Partial Public Class UiTests
             Assert.Contains("<TD>D2401", Page())
             Assert.DoesNotContain("<TD>D0001", Page())
             Assert.Equal("100 záznamů", Item(view, "WBMenuDInfo").Text)
+            ' A filter typed into the prompt of WBMenuDInfo is used.
+            Dim prompt = Answering(Sub(f)
+                                       If f.Text <> "Filtr" Then Return
+                                       f.Controls.OfType(Of TextBox).Single().Text = "1:D2500"
+                                       f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                   End Sub)
+            CType(Item(view, "WBMenuDInfo"), ToolStripMenuItem).PerformClick()
+            prompt.Stop()
+            Assert.Equal("1 záznamů", Item(view, "WBMenuDInfo").Text)
 
             ' The column count of the table overview is chosen from a list and kept in ui.cfg.
             Dim timer = Answering(Sub(f)

@@ -141,6 +141,32 @@ Public Class UiTasksTests
         End Try
     End Sub
 
+    ''' <summary>ZENRAFEN's compares are editor entries: they leave both tasks' state as it was.</summary>
+    <Fact>
+    Public Sub CompareEntriesWriteTheResultAndLeaveBothTasksOk()
+        Dim app = AppFolder(File.ReadAllText(Path.Combine(RepoBin, "prg.cfg")))
+        Dim t1 = NewTask(app, "T1", "A;alfa;1" & vbLf & "B;beta;2" & vbLf)
+        Dim t2 = NewTask(app, "T2", "A;alfa;1" & vbLf & "B;beta;3" & vbLf)
+        Dim home = NewFolder(), before = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", home)
+        Dim main = StartOn(app, "T1")
+        Try
+            ' The Porovnat button and the register entry, unattended (flag N) with T2 for the folder dialog's "?".
+            For Each entry In New Object() {UiTests.Ctl(Of Control)(main, "PanelL2B").Controls.OfType(Of Button).Single(Function(b) b.Text = "Porovnat"), Item(main, "MenuEdit", "Registr změn - porovnat s jinou úlohou")}
+                entry.Tag = Replace(entry.Tag, " P N ? ", " N N " & t2 & " ")
+                Assert.Empty(Answering(Sub() main.menuClick(entry, EventArgs.Empty)))
+            Next
+            Assert.Contains("0000002: úloha 2 ;B;beta;3", File.ReadAllLines(Path.Combine(home, "VSTOOLS", "compare.tmp")))
+            Assert.Equal("T2;VUD;Vodní díla;1;1;0;0", File.ReadAllLines(Path.Combine(t1, "rz_tab.txt"))(1))
+            Assert.Contains("STAV#OK", Info(t1))
+            Assert.Contains("STAV#OK", Info(t2))
+            Assert.Equal("Zpracováno", UiTests.Ctl(Of TextBox)(main, "TxtUlohaStav").Text)
+        Finally
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", before)
+            main.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub EditWaitsForTheEditorAndDatReachesTheDataView()
         Dim app = AppFolder(File.ReadAllText(Path.Combine(RepoBin, "prg.cfg")))
@@ -351,6 +377,24 @@ Public Class UiTasksTests
     End Sub
 
     <Fact>
+    Public Sub UpdateSetOfAnotherBuildIsRefused()
+        Dim app = NewFolder()
+        Dim target = NewTask(app, "T1", "A;alfa;1" & vbLf)
+        Dim sada = NewFolder()
+        File.WriteAllText(Path.Combine(sada, "uloha.upd"), "ULOHA_ID#SADA" & vbLf & "SESTAVENI#ALT" & vbLf & "UPDATE#REWRITEFILES" & vbLf)
+        File.WriteAllText(Path.Combine(sada, "vud.txt"), "ID;NAZEV;HODNOTA" & vbLf & "B;beta;2" & vbLf)
+        Dim main = StartOn(app, "T1")
+        Try
+            Dim messages = Answering(Sub() Item(main, "MenuUlohaExpimpUpdImp").PerformClick(), Function(f) PickPath(Dialog(main, "FolderBrowserDialog"), f, sada))
+            Assert.Equal("Aktualizaci/doplnění dat nelze provést, protože aktualizační data nejsou určena pro aktuální sestavení aplikace." & vbCrLf &
+                         "Aktuální sestavení aplikace: STD" & vbCrLf & "Aktualizační data: ALT", messages.Last())
+            Assert.Equal("ID;NAZEV;HODNOTA" & vbLf & "A;alfa;1" & vbLf, File.ReadAllText(Path.Combine(target, "vud.txt")))
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MailHandsTheChosenFilesToTheMailStandIn()
         Dim app = NewFolder()
         NewTask(app, "T1", "A;alfa;1" & vbLf)
@@ -371,6 +415,27 @@ Public Class UiTasksTests
         End Try
     End Sub
 
+    ''' <summary>Úloha → Porovnat: compares the selected task with another in FrmCompare (rows listed when
+    ''' listing is given) and returns the report that it shows; messages gets the message boxes.</summary>
+    Private Shared Function Compare(ByVal main As Form, ByVal other As String, ByRef messages As List(Of String), Optional ByVal listing As Boolean = False) As String
+        Dim report As String = Nothing
+        messages = Answering(Sub() Item(main, "MenuUlohaComp").PerformClick(),
+                             Function(f)
+                                 If f.Name = "FrmCompare" Then
+                                     UiTests.Ctl(Of ComboBox)(f, "CmbUloha").SelectedItem = other
+                                     UiTests.Ctl(Of CheckBox)(f, "ChkLinesR").Checked = listing
+                                     UiTests.Ctl(Of Button)(f, "BtnOk").PerformClick()
+                                 ElseIf f.Name = "FrmFileView" Then
+                                     report = UiTests.Ctl(Of TextBox)(f, "TextView").Text
+                                     f.Close()
+                                 Else
+                                     Return False
+                                 End If
+                                 Return True
+                             End Function)
+        Return report
+    End Function
+
     <Fact>
     Public Sub CompareCountsTheDifferingRecords()
         Dim app = NewFolder()
@@ -379,23 +444,38 @@ Public Class UiTasksTests
         Dim main = StartOn(app, "T1")
         Try
             UiTests.Modul.GetField("souborcomp").SetValue(Nothing, app & "\usr\compare.tmp")
-            Dim report As String = Nothing
-            Dim messages = Answering(Sub() Item(main, "MenuUlohaComp").PerformClick(),
-                                     Function(f)
-                                         If f.Name = "FrmCompare" Then
-                                             UiTests.Ctl(Of ComboBox)(f, "CmbUloha").SelectedItem = "T2"
-                                             UiTests.Ctl(Of Button)(f, "BtnOk").PerformClick()
-                                         ElseIf f.Name = "FrmFileView" Then
-                                             report = UiTests.Ctl(Of TextBox)(f, "TextView").Text
-                                             f.Close()
-                                         Else
-                                             Return False
-                                         End If
-                                         Return True
-                                     End Function)
+            Dim messages As List(Of String) = Nothing
+            Dim report = Compare(main, "T2", messages)
             Assert.Equal({"Porovnání úloh bylo dokončeno." & vbCrLf & vbCrLf & "Porovnáno celkem 1 tabulek, nalezeno 2 rozdílných záznamů v 1 tabulkách (0 chyb)."}, messages)
             Assert.Contains("Úloha 2: " & app & "\data\T2", report)
             Assert.Contains("Tabulka: VUD", report)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CompareListsEveryRowOnlyInOneTaskAndEveryChangedRow()
+        Dim app = NewFolder()
+        NewTask(app, "T1", "VD01;a;1" & vbLf & "VD02;b;7" & vbLf & "VD03;c;3" & vbLf)
+        NewTask(app, "T2", "VD01;a;1" & vbLf & "VD02;b;8" & vbLf & "VD04;d;4" & vbLf)
+        NewTask(app, "T3", "VD01;a;1" & vbLf & "VD05;e;5" & vbLf)
+        NewTask(app, "T4", "VD01;a;1" & vbLf & "VD02;b;8" & vbLf)
+        Dim main = StartOn(app, "T1")
+        Try
+            UiTests.Modul.GetField("souborcomp").SetValue(Nothing, app & "\usr\compare.tmp")
+            Dim messages As List(Of String) = Nothing
+            Dim rows = Function(report As String) report.Split(CChar(vbLf)).Select(Function(l) l.TrimEnd()).Where(Function(l) l.StartsWith("000") Or l.StartsWith("Rozdíly"))
+            Assert.Equal({"0000001: úloha 1 ;VD02;b;7", "0000001: úloha 2 ;VD02;b;8", "0000002: úloha 1 ;VD03;c;3", "0000002: úloha 2 ;záznam v úloze 2 nenalezen",
+                          "0000003: úloha 1 ;záznam v úloze 1 nenalezen", "0000003: úloha 2 ;VD04;d;4", "Rozdíly: počet záznamů 3 (z toho rozdílné existující záznamy: 1)"},
+                         rows(Compare(main, "T2", messages, True)))
+            Assert.Contains("nalezeno 3 rozdílných záznamů", messages.Single())
+            ' VD03 lies past every row of T4, whose rows are all matched.
+            Assert.Contains("0000002: úloha 1 ;VD03;c;3", rows(Compare(main, "T4", messages, True)))
+            SelectTask(main, "T3")
+            Assert.Equal({"0000001: úloha 1 ;VD05;e;5", "0000001: úloha 2 ;záznam v úloze 2 nenalezen", "0000002: úloha 1 ;záznam v úloze 1 nenalezen", "0000002: úloha 2 ;VD02;b;7",
+                          "0000003: úloha 1 ;záznam v úloze 1 nenalezen", "0000003: úloha 2 ;VD03;c;3", "Rozdíly: počet záznamů 3 (z toho rozdílné existující záznamy: 0)"},
+                         rows(Compare(main, "T1", messages, True)))
         Finally
             main.Close()
         End Try

@@ -26,11 +26,11 @@ Public Class ZenrafenTests
     End Function
 
     ''' <summary>Runs ZENRAFEN with its ApplicationData folder (XDG_CONFIG_HOME under Mono) at userHome.</summary>
-    Private Shared Sub RunAsUser(ByVal userHome As String, ByVal ParamArray args() As String)
+    Private Shared Sub RunAsUser(ByVal cfg As String, ByVal userHome As String, ByVal ParamArray args() As String)
         Dim before = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", userHome)
         Try
-            Run(AppFolder(Cfg), "ZENRAFEN.exe", args)
+            Run(AppFolder(cfg), "ZENRAFEN.exe", args)
         Finally
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", before)
         End Try
@@ -40,7 +40,7 @@ Public Class ZenrafenTests
     Public Sub StdCompareWritesTheReport()
         Dim root = Tasks(Vud1, Vud2)
         Dim home = NewFolder()
-        RunAsUser(home, Path.Combine(root, "T1"), "N", "N", Path.Combine(root, "T2"), "STD", "COMPARE", "VUD")
+        RunAsUser(Cfg, home, Path.Combine(root, "T1"), "N", "N", Path.Combine(root, "T2"), "STD", "COMPARE", "VUD")
         Dim report = File.ReadAllLines(Path.Combine(home, "VSTOOLS", "compare.tmp"))
         Assert.Equal("Úloha 2          : " & Path.Combine(root, "T2"), report(5))
         Assert.Equal({"Tabulka: VUD", "Soubor : vud.txt", "Úloha 1: OK", "Úloha 2: OK", "Úloha 1: celkem záznamů 3", "Úloha 2: celkem záznamů 3",
@@ -50,13 +50,23 @@ Public Class ZenrafenTests
                       "Rozdíly: počet záznamů 2 (z toho rozdílné existující záznamy: 2)", "", "Konec protokolu o porovnání úloh."}, report.Skip(7))
     End Sub
 
+    ''' <summary>The key is NAZEV, the second column; task 1's last row lies past every row of task 2.</summary>
+    <Fact>
+    Public Sub StdCompareMatchesOnTheKeyColumnsToTheLastRow()
+        Dim root = Tasks("1;A;1" & vbLf & "2;B;2" & vbLf & "3;C;3" & vbLf, "1;A;1" & vbLf & "9;B;5" & vbLf)
+        Dim home = NewFolder()
+        RunAsUser(Cfg.Replace("#Y;N;N", "#N;Y;N"), home, Path.Combine(root, "T1"), "N", "N", Path.Combine(root, "T2"), "STD", "COMPARE", "VUD")
+        Assert.Equal({"0000002: úloha 1 ;2;B;2", "0000002: úloha 2 ;9;B;5", "0000003: úloha 1 ;3;C;3", "0000003: úloha 2 - záznam nenalezen", "Rozdíly: počet záznamů 3 (z toho rozdílné existující záznamy: 2)"},
+                     File.ReadAllLines(Path.Combine(home, "VSTOOLS", "compare.tmp")).Skip(15).Take(5))
+    End Sub
+
     <Fact>
     Public Sub StdDeleteRemovesTheReport()
         Dim root = Tasks(Vud1, Vud2)
         Dim home = NewFolder()
         Directory.CreateDirectory(Path.Combine(home, "VSTOOLS"))
         File.WriteAllText(Path.Combine(home, "VSTOOLS", "compare.tmp"), "Výsledky porovnání úloh")
-        RunAsUser(home, Path.Combine(root, "T1"), "N", "N", Path.Combine(root, "T2"), "STD", "DELETE", "VUD")
+        RunAsUser(Cfg, home, Path.Combine(root, "T1"), "N", "N", Path.Combine(root, "T2"), "STD", "DELETE", "VUD")
         Assert.False(File.Exists(Path.Combine(home, "VSTOOLS", "compare.tmp")))
         Assert.False(File.Exists(Path.Combine(root, "T1", "uloha.err")))
     End Sub

@@ -290,9 +290,10 @@ Public Class FrmCompare
             radkyplain = 0
             Dim r7 = Split(pomtext, ";")
             ' Both arrays are (column, row) and sorted by raditPole2d before this merge. Rows of
-            ' r2 before radkyplain are already matched and are not searched again.
+            ' r2 before radkyplain are already matched or listed and are not searched again; once
+            ' all are, a task 1 row is compared with the last one and so listed as missing.
             For jpom = 0 To UBound(r, 2)
-                For ipom = radkyplain To UBound(r2, 2)
+                For ipom = Math.Min(radkyplain, UBound(r2, 2)) To UBound(r2, 2)
                     chyba = True
 
                     ' Only the first UBound(r7) + 1 columns of each row are compared as the key.
@@ -302,7 +303,7 @@ Public Class FrmCompare
                             chyba = False
 
                             'hledat dalsi otevrenim cyklu pro neshodny radek
-                            If r2(kpom, ipom) < r(kpom, jpom) Then
+                            If r2(kpom, ipom) < r(kpom, jpom) And ipom < UBound(r2, 2) Then
                                 GoTo pokracovani1
                             ElseIf r2(kpom, ipom) > r(kpom, jpom) Or (ipom = UBound(r2, 2)) Then
                                 'dalsi vyskyt v alt nez v act poskytuje informaci o chybejicim radku v alt jinak je mozne zacit hledani v nasledujicich radcich natoz souboru
@@ -318,20 +319,15 @@ Public Class FrmCompare
                                     PrintLine(1, Format(OdlNo, "0000000") & ": úloha 2 ;záznam v úloze 2 nenalezen")
                                 End If
 
-                                GoTo pokracovani0
+                                Exit For
                             End If
                         End If
                     Next
 
-                    If chyba = True Then
-                        ' The matched task 2 row is consumed before the range below is computed.
-                        radkyplain = ipom + 1
-                    End If
-
                     If chyba = True Or jpom = UBound(r, 2) Then
                         'vypis radku pozic v poli mimo aktualni radek
                         If jpom = UBound(r, 2) Then 'chce chybejici radky na konci aktualniho souboru nebo na neukoncenem vyhledavani-pohyb uvnitr souboru alt-act
-                            ' On the last task 1 row, every task 2 row after the consumed ones is
+                            ' On the last task 1 row, every task 2 row not yet matched or listed is
                             ' reported as missing in task 1.
                             subeg = UBound(r2, 2)
                         Else : subeg = ipom - 1
@@ -339,6 +335,7 @@ Public Class FrmCompare
 
                         'vypsat radky v ALT neobsazene v ACT
                         For i = radkyplain To subeg
+                            If chyba = True And i = ipom Then Continue For
                             OdlNo = OdlNo + 1
 
                             If (ChkLinesR.Checked = True) And (maxradku = -1 Or OdlNo <= maxradku) Then
@@ -353,6 +350,7 @@ Public Class FrmCompare
                         Next
                     End If
                     If chyba = True Then
+                        radkyplain = ipom + 1
 
                         'vypisovani vsech nezhodnych radku
                         For k = 0 To UBound(r, 1)
@@ -375,8 +373,8 @@ Public Class FrmCompare
                                 GoTo pokracovani0
                             End If
                         Next
-                        Exit For
                     End If
+                    Exit For
 pokracovani1:
                 Next
 pokracovani0:

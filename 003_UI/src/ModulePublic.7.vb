@@ -276,8 +276,9 @@ Partial Module ModulePublic
                     Dim radek As Object
                     radek = Split(LineInput(1), "#")
                     ' Each line has the form KEY#VALUE. A line without "#" has no radek(1) and
-                    ' ends in the error handler. A SESTAV line must name the current build uimode.
-                    If radek(0) = "SESTAV" And radek(1) <> uimode Then
+                    ' ends in the error handler. The SESTAVENI line (written by EXPUPD) must name
+                    ' the current build uimode.
+                    If radek(0) = "SESTAVENI" And radek(1) <> uimode Then
                         FrmMsgBox.zprava(FrmMain.Text, "Aktualizaci/doplnění dat nelze provést, protože aktualizační data nejsou určena pro aktuální sestavení aplikace." & vbCrLf & "Aktuální sestavení aplikace: " & uimode & vbCrLf & "Aktualizační data: " & radek(1), False, False, "CRITICAL")
                         FileClose(1)
                         GoTo konecbezhlaseni
