@@ -114,7 +114,6 @@ LabNacitatparametry:
 
         ' inicializace příznaků
         dokonceno = False
-        varovani = False
 
         ' příznak UI, jiná hodnota než N a P znamená Y
         polepom = Parametry(2)
@@ -159,7 +158,6 @@ LabNacitatparametry:
         logtext = ClassProgress.zpracProgress(startproc, 0, "načítání konfigurace cfg", ProgressUk, LblUk, LblUkT, "", starttime, prgname)
         nacistUlohu(souborcfg, Parametry)
 
-        If ukoncit Then GoTo Err_Handler
         logtext = "Požadovaný výpočet (simulace jakosti vody) není součástí této verze programu !"
         GoTo Err_Handler
 
