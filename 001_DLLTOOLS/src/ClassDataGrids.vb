@@ -11,7 +11,7 @@ Public Class ClassDataGrids
             Next
         Next
         ' Tag the selected row so the selection can follow it after sorting.
-        pole(dg.ColumnCount, dg.CurrentCell.RowIndex) = "CURRENT"
+        If dg.CurrentCell.RowIndex <= dg.Rows.Count - 2 Then pole(dg.ColumnCount, dg.CurrentCell.RowIndex) = "CURRENT"
 
         pole = ClassArrays.raditPole2d(pole, sloupce, typy, smer, ukazatel)
 
