@@ -74,7 +74,7 @@ Public Class FrmFileView
                 vyx.Text = nadpis
 
                 'pdf
-                If InStr(soubor, ".pdf", CompareMethod.Text) > 0 Then
+                If String.Equals(Path.GetExtension(soubor), ".pdf", StringComparison.OrdinalIgnoreCase) Then
                     vyx.TextView.Visible = False
                     vyx.PdfView.Visible = True
                     vyx.PdfView.Dock = DockStyle.Fill
@@ -90,7 +90,7 @@ Public Class FrmFileView
 
                     ' Puts the window flush with the right edge of the parent's screen.
                     vyx.Left = Screen.FromControl(parentform).WorkingArea.Left + Screen.FromControl(parentform).WorkingArea.Width - vyx.Width
-                    vyx.Top = 1
+                    vyx.Top = Screen.FromControl(parentform).WorkingArea.Top
                     vyx.StartPosition = FormStartPosition.Manual
 
                     vyx.PdfView.LoadFile(soubor)
@@ -107,7 +107,7 @@ Public Class FrmFileView
 
                     ' A multiline TextBox breaks lines only on CRLF, so bare LF endings are
                     ' widened. The text is read in the system's default ANSI code page.
-                    vyx.TextView.Text = Replace(My.Computer.FileSystem.ReadAllText(soubor, System.Text.Encoding.Default), vbLf, vbCrLf)
+                    vyx.TextView.Text = Replace(Replace(My.Computer.FileSystem.ReadAllText(soubor, System.Text.Encoding.Default), vbCrLf, vbLf), vbLf, vbCrLf)
                     vyx.TextView.SelectionStart = 0
                     vyx.TextView.SelectionLength = 0
                 End If
@@ -115,6 +115,7 @@ Public Class FrmFileView
                 If cekat Then
                     vyx.ShowInTaskbar = False
                     vyx.ShowDialog()
+                    vyx.Dispose()
                 Else
                     vyx.ShowInTaskbar = True
                     vyx.Show()
@@ -124,7 +125,7 @@ Public Class FrmFileView
                 ' Any failure above falls back to the file's default application. When waiting,
                 ' this blocks until that process exits.
                 Dim proces As System.Diagnostics.Process = System.Diagnostics.Process.Start(soubor, CStr(1))
-                If cekat Then
+                If cekat AndAlso proces IsNot Nothing Then
                     proces.WaitForExit()
                 End If
             End Try
