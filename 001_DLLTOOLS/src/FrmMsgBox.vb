@@ -115,6 +115,9 @@ Public Class FrmMsgBox
         dFrm.ShowDialog()
         ' Returns "YES" plus any entered value, "NO" or "CANCEL". It stays Nothing if the window
         ' closes without a button press.
-        Return dFrm.Tag
+        Dim vysledek As Object = dFrm.Tag
+        dFrm.PanelIcon.BackgroundImage.Dispose()
+        dFrm.Dispose()
+        Return vysledek
     End Function
 End Class
