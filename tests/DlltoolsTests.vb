@@ -103,7 +103,12 @@ Public Class DlltoolsTests
         Assert.Contains("zpracováno: 75 %, probíhá fáze výpočtu: 4/4", progress("5/4", 0))
         Assert.Contains("zpracováno: 30 %, probíhá fáze výpočtu: 1/1", progress("x/4", 30))
         Assert.Contains("zpracováno: 40 %, probíhá fáze výpočtu: 1/1", progress("0", 40))
+        ' Phases compare as numbers: 9 of 10 is not cut to 10 of 10.
+        Assert.Contains("zpracováno: 80 %, probíhá fáze výpočtu: 9/10", progress("9/10", 0))
+        ' Minutes are cut, not rounded: 7190 s is 1:59, not 1:60.
+        ClassProgress.zpracProgress("1/1", 50, "krok", bar, lbl, lblt, log, Now.AddSeconds(-7190), "PRG")
+        Assert.StartsWith("čas zpracování: 1:59 hod,", lblt.Text)
         Assert.Equal("PRG - probíhá: krok...", lbl.Text)
-        Assert.Equal(5, File.ReadAllLines(log).Count(Function(l) l.EndsWith(" PRG: krok")))
+        Assert.Equal(7, File.ReadAllLines(log).Count(Function(l) l.EndsWith(" PRG: krok")))
     End Sub
 End Class

@@ -20,7 +20,7 @@ Public Class ClassProgress
                     'mid přesune okno relativně k levé hraně obrazovky, je třeba přičítat levou hranu obrazovky
                     levaHrana = CInt(Mid(pozicex, 2)) - sirkaoknaukazatele
                 Else
-                    levaHrana = obrazovka.WorkingArea.Width - obrazovka.WorkingArea.Left() - sirkaoknaukazatele
+                    levaHrana = obrazovka.WorkingArea.Left() + obrazovka.WorkingArea.Width - sirkaoknaukazatele
                 End If
 
             Case "C"
@@ -28,7 +28,7 @@ Public Class ClassProgress
                     'mid přesune okno relativně k levé hraně obrazovky, je třeba přičítat levou hranu obrazovky
                     levaHrana = CInt(Mid(pozicex, 2)) / 2 + sirkaoknaukazatele / 2
                 Else
-                    levaHrana = (obrazovka.WorkingArea.Width - obrazovka.WorkingArea.Left()) / 2 - sirkaoknaukazatele / 2
+                    levaHrana = obrazovka.WorkingArea.Left() + obrazovka.WorkingArea.Width / 2 - sirkaoknaukazatele / 2
                 End If
             Case Else
                 If IsNumeric(pozicex) Then
@@ -55,7 +55,7 @@ Public Class ClassProgress
                     'mid přesune okno relativně k levé hraně obrazovky, je třeba přičítat levou hranu obrazovky
                     horniHrana = CInt(Mid(pozicey, 2)) - vyskaoknaukazatele
                 Else
-                    horniHrana = obrazovka.WorkingArea.Height - obrazovka.WorkingArea.Top() - vyskaoknaukazatele
+                    horniHrana = obrazovka.WorkingArea.Top() + obrazovka.WorkingArea.Height - vyskaoknaukazatele
                 End If
 
             Case "C"
@@ -63,7 +63,7 @@ Public Class ClassProgress
                     'mid přesune okno relativně k levé hraně obrazovky, je třeba přičítat levou hranu obrazovky
                     horniHrana = CInt(Mid(pozicey, 2)) / 2 + vyskaoknaukazatele / 2
                 Else
-                    horniHrana = (obrazovka.WorkingArea.Height - obrazovka.WorkingArea.Top()) / 2 - vyskaoknaukazatele / 2
+                    horniHrana = obrazovka.WorkingArea.Top() + obrazovka.WorkingArea.Height / 2 - vyskaoknaukazatele / 2
                 End If
             Case Else
                 If IsNumeric(pozicey) Then
@@ -91,7 +91,7 @@ Public Class ClassProgress
         ElseIf aktualnifaze(0) = 0 Or aktualnifaze(1) = 0 Then
             fazevypoctu = "1/1"
             aktualnifaze = Split(fazevypoctu, "/")
-        ElseIf aktualnifaze(0) > aktualnifaze(1) Then
+        ElseIf CDbl(aktualnifaze(0)) > CDbl(aktualnifaze(1)) Then
             fazevypoctu = aktualnifaze(1) & "/" & aktualnifaze(1)
             aktualnifaze = Split(fazevypoctu, "/")
         End If
@@ -145,7 +145,7 @@ Public Class ClassProgress
         ElseIf timesec < 3600 Then
             readabletimeHMS = CStr(Int(timesec / 60)) & " min"
         Else
-            readabletimeHMS = CStr(Int(timesec / 3600)) & ":" & Format((timesec / 3600 - Int(timesec / 3600)) * 60, "00") & " hod"
+            readabletimeHMS = CStr(Int(timesec / 3600)) & ":" & Format(Int((timesec - Int(timesec / 3600) * 3600) / 60), "00") & " hod"
         End If
         Return readabletimeHMS
     End Function
