@@ -98,7 +98,9 @@ Public Class NstloadrTests
     <Fact>
     Public Sub StorageAddDuplicateDeleteEdit()
         Dim root = ""
-        Dim app = Setup("CODE#F1#U#STD#Slozka#01.01.2020#P_#x~y" & vbLf & "DATA#F1#U#STD#VUD#.\store#vud.txt" & vbLf, root)
+        ' F1 of the build JINE shares code and type with the F1 that is edited.
+        Dim app = Setup("CODE#F1#U#STD#Slozka#01.01.2020#P_#x~y" & vbLf & "DATA#F1#U#STD#VUD#.\store#vud.txt" & vbLf &
+                        "CODE#F1#U#JINE#Jina#01.01.2020#P_#" & vbLf & "DATA#F1#U#JINE#VUDX#.\jina#vudx.txt" & vbLf, root)
         Dim ldf = Path.Combine(app, "NSTLOADR.ldf")
         Dim after = Function(keys As String) As String
                         Dim before = File.ReadAllText(ldf)
@@ -125,10 +127,11 @@ Public Class NstloadrTests
                 Xdo("key Tab type .\\store2")
                 Xdo("key Tab type vud2.txt")
                 Dim lines = after("mousemove --window " & WaitFor("^OK$") & " 5 5 click 1").Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
-                Assert.Equal(4, lines.Length)
-                Assert.StartsWith("CODE#NEW-01###Nové úložiště#", lines(0))
-                Assert.Matches("^CODE#F1#U#STD#Nova#[^#]+#P_#x~y$", lines(1))
-                Assert.Equal({"DATA#F1#U#STD#VUD#.\store#vud.txt", "DATA#F1#U#STD#VUD2#.\store2#vud2.txt"}, lines.Skip(2))
+                Assert.Equal(6, lines.Length)
+                Assert.Equal({"CODE#F1#U#JINE#Jina#01.01.2020#P_#", "DATA#F1#U#JINE#VUDX#.\jina#vudx.txt"}, lines.Take(2))
+                Assert.StartsWith("CODE#NEW-01###Nové úložiště#", lines(2))
+                Assert.Matches("^CODE#F1#U#STD#Nova#[^#]+#P_#x~y$", lines(3))
+                Assert.Equal({"DATA#F1#U#STD#VUD#.\store#vud.txt", "DATA#F1#U#STD#VUD2#.\store2#vud2.txt"}, lines.Skip(4))
             Finally
                 p.Kill()
             End Try

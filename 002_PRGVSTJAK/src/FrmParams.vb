@@ -60,7 +60,12 @@ Public Class FrmParams
         'načtení souboru KONFIG.CFG
         Dim radek As String = ""
         Dim pole_radek As System.Object
+        Err.Clear()
         FileOpen(1, souborcfg, OpenMode.Input)
+        If Err.Number <> 0 Then
+            zprava(Me.Text, "Konfigurační soubor aplikace cfg nelze otevřít !", False, False, "CRITICAL")
+            Exit Sub
+        End If
         Dim soubor2
         While Not EOF(1)
             radek = LineInput(1)
