@@ -63,7 +63,7 @@ Partial Public Class FrmConfig
         Me.Width = Screen.FromControl(FrmMain).WorkingArea.Width - 80
         Me.Left = Screen.FromControl(FrmMain).WorkingArea.Left + 40
         Me.Height = CInt(Screen.FromControl(FrmMain).WorkingArea.Height * 0.7)
-        Me.Top = CInt(Screen.FromControl(FrmMain).WorkingArea.Height * 0.15)
+        Me.Top = Screen.FromControl(FrmMain).WorkingArea.Top + CInt(Screen.FromControl(FrmMain).WorkingArea.Height * 0.15)
         '***************************************************************************
         Dim controlinzpav As Control
         Dim tabiz As TabPage
@@ -243,9 +243,9 @@ PROBLEM:
             ' This scrolls so the selected row sits near the middle of the view. Example: with
             ' 20 rows displayed and row 50 selected, kz is 50 - 10 + 1 = 41. Math.Round rounds
             ' halves to even, so 13 rows give 6.
-            kz = sender.SelectedCells(0).RowIndex - Math.Round(DGFile.DisplayedRowCount(False) / 2) + 1
+            kz = sender.SelectedCells(0).RowIndex - Math.Round(sender.DisplayedRowCount(False) / 2) + 1
             ' Rows near the top, including negative results, scroll to the first row.
-            If kz < Math.Round(DGFile.DisplayedRowCount(False) / 2) + 1 Then kz = 0
+            If kz < Math.Round(sender.DisplayedRowCount(False) / 2) + 1 Then kz = 0
             sender.FirstDisplayedScrollingRowIndex = kz
         End If
     End Sub
