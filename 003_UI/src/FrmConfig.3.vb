@@ -18,42 +18,43 @@ Partial Public Class FrmConfig
         ' If the selected tab matches no case, retcode is never set and the error message below
         ' does not appear.
         Dim retcode
+        Dim dgrazeny As DataGridView = Nothing
         Select Case TabsConfig.SelectedTab.Name
             Case TabUISpravaUloh.Name
-                retcode = raditDataGrid(DGUI, "0;1", "C;C", "A;A")
+                retcode = raditDataGrid(DGUI, "0;1", "C;C", "A;A") : dgrazeny = DGUI
             Case TabSestaveni.Name
-                retcode = raditDataGrid(DGSestaveni, "0", "C", "A")
+                retcode = raditDataGrid(DGSestaveni, "0", "C", "A") : dgrazeny = DGSestaveni
             Case TabFile.Name
-                retcode = raditDataGrid(DGFile, "1;0", "C;C", "A;A")
+                retcode = raditDataGrid(DGFile, "1;0", "C;C", "A;A") : dgrazeny = DGFile
             Case TabCodeDef.Name
-                retcode = raditDataGrid(DGCodeDef, "0", "C", "A")
+                retcode = raditDataGrid(DGCodeDef, "0", "C", "A") : dgrazeny = DGCodeDef
             Case TabCode.Name
-                retcode = raditDataGrid(DGCode, "0;1", "C;C", "A;A")
+                retcode = raditDataGrid(DGCode, "0;1", "C;C", "A;A") : dgrazeny = DGCode
             Case TabGraf.Name
-                retcode = raditDataGrid(DGGraf, "0;1", "C;C", "A;A")
+                retcode = raditDataGrid(DGGraf, "0;1", "C;C", "A;A") : dgrazeny = DGGraf
             Case TabGrafCode.Name
-                retcode = raditDataGrid(DGGrafcode, "0;1", "C;C", "A;A")
+                retcode = raditDataGrid(DGGrafcode, "0;1", "C;C", "A;A") : dgrazeny = DGGrafcode
             Case TabStat.Name
-                retcode = raditDataGrid(DGStat, "0", "C", "A")
+                retcode = raditDataGrid(DGStat, "0", "C", "A") : dgrazeny = DGStat
             Case TabStatCode.Name
-                retcode = raditDataGrid(DGStatcode, "0;1", "C;C", "A;A")
+                retcode = raditDataGrid(DGStatcode, "0;1", "C;C", "A;A") : dgrazeny = DGStatcode
             Case TabUloha.Name
-                retcode = raditDataGrid(DGUloha, "0", "C", "A")
+                retcode = raditDataGrid(DGUloha, "0", "C", "A") : dgrazeny = DGUloha
             Case TabUlohaMenu.Name
-                retcode = raditDataGrid(DGUlohaMenu, "0;1", "C;C", "A;A")
+                retcode = raditDataGrid(DGUlohaMenu, "0;1", "C;C", "A;A") : dgrazeny = DGUlohaMenu
             Case TabUlohaEdit.Name
-                retcode = raditDataGrid(DGUlohaEdit, "0;1", "C;N", "A;A")
+                retcode = raditDataGrid(DGUlohaEdit, "0;1", "C;N", "A;A") : dgrazeny = DGUlohaEdit
             Case TabUlohaRun.Name
-                retcode = raditDataGrid(DGUlohaRun, "0;1", "C;N", "A;A")
+                retcode = raditDataGrid(DGUlohaRun, "0;1", "C;N", "A;A") : dgrazeny = DGUlohaRun
             Case TabUlohaHelp.Name
-                retcode = raditDataGrid(DGUlohaHelp, "0;1", "C;N", "A;A")
+                retcode = raditDataGrid(DGUlohaHelp, "0;1", "C;N", "A;A") : dgrazeny = DGUlohaHelp
             Case TabUlohaCopycompare.Name
-                retcode = raditDataGrid(DGUlohaCopycompare, "0;1", "C;C", "A;A")
+                retcode = raditDataGrid(DGUlohaCopycompare, "0;1", "C;C", "A;A") : dgrazeny = DGUlohaCopycompare
             Case TabProjektWebmap.Name
-                retcode = raditDataGrid(DGProjektWebmap, "0", "C", "A")
+                retcode = raditDataGrid(DGProjektWebmap, "0", "C", "A") : dgrazeny = DGProjektWebmap
         End Select
         'přesunuju focus z headeru, jinak na něm zůstane, a nechci aby tam vypadalo jako by byl vybraný
-        Me.DGProjektWebmap.Select()
+        If dgrazeny IsNot Nothing Then dgrazeny.Select()
         Me.Cursor = Cursors.Default
         ' A return code of -1 from raditDataGrid is treated as a failed sort.
         If retcode = -1 Then DLLTOOLS.FrmMsgBox.zprava(Text, "Chyba během řazení dat !", False, False, "CRITICAL")
