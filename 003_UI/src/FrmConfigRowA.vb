@@ -69,7 +69,7 @@ Public Class FrmConfigRowA
                        "(stávající počet hodnot je " & cnt & ")", _
                        "Změna rozměru pole", _
                        cnt)
-        If IsNumeric(idx) Then
+        If IsNumeric(idx) AndAlso CInt(idx + 1) >= 1 Then
             Dim vb, iy
             vb = InputBox("Předvyplnit prázdné hodnoty:", "Předvyplnění hodnot pole")
             ' One row more than the requested count, because the last grid row is the new-entry
