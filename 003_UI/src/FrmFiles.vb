@@ -92,6 +92,8 @@ Public Class FrmFiles
     Private Sub LstBoxText_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles LstBoxText.DoubleClick
         Dim Tag As Object
 
+        If LstBoxText.SelectedIndex < 0 Then Exit Sub
+
         On Error Resume Next
 
         ' Takes the text up to and including the first "]", e.g. "[3] abc" gives "[3]" and "abc".
