@@ -248,13 +248,13 @@ Partial Public Class FrmMain
         'Doplnění comba úložišti
         Dim i
         ' The combo is filled in the same order as LstUloziste, so the selected storage index
-        ' below maps directly to a combo index; a storage must be selected.
+        ' below maps directly to a combo index when a storage is selected.
         For i = 0 To LstUloziste.Items.Count - 1
             FrmCompare.CmbUloziste.Items.Add(LstUloziste.Items.Item(i).Text)
         Next i
 
         'Nastavení vybrané úlohy v seznamu úloh
-        FrmCompare.CmbUloziste.SelectedIndex = LstUloziste.SelectedItems(0).Index
+        If LstUloziste.SelectedItems.Count > 0 Then FrmCompare.CmbUloziste.SelectedIndex = LstUloziste.SelectedItems(0).Index
 
         'Zobrazení formuláře
         FrmCompare.ShowDialog()
