@@ -101,6 +101,7 @@ Public Class FrmViewHtml
         Call ModulePublic.vypisDatovehoModelu()
     End Sub
     Private Sub ListViewData_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListViewData.MouseClick
+        If Me.ListViewData.SelectedItems.Count = 0 Then Exit Sub
         vmTYP = "D"
         vmTABLE = Me.ListViewData.SelectedItems.Item(0).Tag
         ' Empty, non-numeric tags reset paging. Prev and Next then fall back to page 1.
