@@ -53,6 +53,11 @@ Partial Module ModulePublic
         If msgend = True Then DLLTOOLS.FrmMsgBox.zprava(FrmMain.Text, "Změny v informacích o úloze byly uloženy.", False, False, "OK")
         Exit Sub
 err1:
+        FileClose(1)
+        For i = 0 To UBound(fslock)
+            fslock(i).Close()
+            fslock(i) = File.Open(fslock(i).Name, FileMode.Open, FileAccess.Read, FileShare.Read)
+        Next
         DLLTOOLS.FrmMsgBox.zprava(FrmMain.Text, "Chyba při pokusu o uložení informací o úloze!", False, False, "CRITICAL")
     End Sub
 
