@@ -127,7 +127,11 @@ konec_cyklu:
             If mb = "YES" Then
 
                 ' uživatel chce smazat
-                IO.Directory.Delete(adr, False)
+                Try
+                    IO.Directory.Delete(adr, False)
+                Catch ex As IO.IOException
+                Catch ex As UnauthorizedAccessException
+                End Try
                 ' The outcome is judged by whether the folder still exists, not by the call
                 ' itself.
                 If Not IO.Directory.Exists(adr) Then
