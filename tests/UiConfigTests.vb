@@ -146,6 +146,11 @@ Partial Public Class UiTests
             Assert.Contains("<TD>D2401", Page())
             Assert.DoesNotContain("<TD>D0001", Page())
             Assert.Equal("100 záznamů", Item(view, "WBMenuDInfo").Text)
+            ' Exactly 1000 matching rows fill one page.
+            Item(view, "WBMenuDFiltr").Text = "1:D1"
+            CType(Item(view, "WBMenuDDo"), ToolStripMenuItem).PerformClick()
+            Assert.Equal("1000 záznamů", Item(view, "WBMenuDInfo").Text)
+            Assert.Equal("1/1", Item(view, "WBMenuDNum").Text)
             ' A filter typed into the prompt of WBMenuDInfo is used.
             Dim prompt = Answering(Sub(f)
                                        If f.Text <> "Filtr" Then Return

@@ -193,7 +193,7 @@ Partial Module ModulePublic
         If IO.File.Exists(souborprgcfg) Then
             ' An upper bound of -1 in the second dimension leaves each lookup empty, so loops
             ' over it run zero times when the file has no lines of that kind.
-            ReDim dslok(2, -1)
+            ReDim dslok(4, -1)
             ReDim dscis(1, -1)
             ReDim dsnul(2, -1)
             ReDim dsgraf(1, -1)
@@ -371,6 +371,8 @@ Partial Module ModulePublic
                                     ReDim Preserve reftabnazev(UBound(reftab))
                                     ReDim Preserve skvystabzn(UBound(reftab))
 
+                                    vmsytovane = Nothing
+                                    vmreferencedata = Nothing
                                     vypaktsestaveni = False
                                     ' "X" with grey colours stays when the table is not in the
                                     ' current build.
@@ -777,6 +779,7 @@ Partial Module ModulePublic
 
                                                 Next
 
+                                                hodnoty = New String() {}
                                                 htmlout = htmlout & "" & Join(hodnoty, "")
 
                                                 radku = 0
@@ -833,11 +836,11 @@ Partial Module ModulePublic
                                                 End While
 
                                                 If Not IsNumeric(FrmViewHtml.WBMenuDInfo.Tag) Then
-                                                    ' The page count is Floor(radku / 999) + 1 and is
+                                                    ' The page count is Floor((radku - 1) / 1000) + 1 and is
                                                     ' stored in the tag, so later calls can stop early.
-                                                    ' For example, 2500 matching rows give Floor(2.50) +
+                                                    ' For example, 2500 matching rows give Floor(2.499) +
                                                     ' 1 = 3, and zero matching rows still give 1.
-                                                    FrmViewHtml.WBMenuDInfo.Tag = Math.Floor(radku / (kolik - 1)) + 1
+                                                    FrmViewHtml.WBMenuDInfo.Tag = IIf(radku > 0, Math.Floor((radku - 1) / kolik) + 1, 1)
                                                     FrmViewHtml.WBMenuDInfo.Text = radku & " záznamů"
                                                 End If
                                                 ' Shows "page/total", using the total stored on the
