@@ -93,7 +93,7 @@ err_:
                   vmTABLE = Mid(typ, 5)
                   vypisDatovehoModelu()
                   Exit Sub
-            ElseIf LCase(Mid(typ, 1, 7)) = "http://" Then
+            ElseIf LCase(Mid(typ, 1, 7)) = "http://" Or LCase(Mid(typ, 1, 8)) = "https://" Then
                   Process.Start(typ, 1)
             ElseIf LCase(Mid(typ, 1, 7)) = "mailto:" Then
                   Process.Start(typ, 1)
@@ -126,7 +126,7 @@ err_:
             Dim proces As Process = System.Diagnostics.Process.Start(program, parametry)
 
             'Nastavení pozice ot okna streantího poocesu ve vztahu k poloze hlavního okna
-            If nastavenipozice = True And FrmMain.WindowState <> FormWindowState.Minimized Then
+            If nastavenipozice = True And proces IsNot Nothing And FrmMain.WindowState <> FormWindowState.Minimized Then
                   ' The child window must exist before its handle and rectangle can be read.
                   proces.WaitForInputIdle()                                                         'Nutná prodleva
                   Dim struct As New RECT
@@ -159,7 +159,7 @@ err_:
             End If
 
             'Čekat na ukončení aplikace
-            If cekat = True Then
+            If cekat = True And proces IsNot Nothing Then
                   proces.WaitForExit()
             End If
 
@@ -265,6 +265,7 @@ err_:
             Dim pstr                                            'Obsah konfigurace spouštěných aplikací
             Dim cmdstr
             Dim wts
+            wts = FrmMain.WindowState
 
             On Error GoTo err_
 
