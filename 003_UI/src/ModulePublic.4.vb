@@ -75,10 +75,12 @@ ERR:    Return "ERR"
                 k = k.PadRight(a, "0")
                 Do
                     ' A suffix counts as the number only if it sits right after the last
-                    ' underscore and has the padded width; otherwise "_01" is appended once and
-                    ' later passes find "_01" and count on from it.
+                    ' underscore and has the padded width, or the width of the last count;
+                    ' otherwise "_01" is appended once and later passes find "_01" and count on
+                    ' from it.
                     If IsNumeric(cislo) And InStrRev(varianta, "_", -1, vbBinaryCompare) = Len(varianta) - a Then
                         varianta = Mid(varianta, 1, InStrRev(varianta, "_", -1, vbBinaryCompare)) & Format(cislo + 1, k)
+                        a = Len(varianta) - InStrRev(varianta, "_", -1, vbBinaryCompare)
                     Else
                         cislo = 0
                         varianta = varianta & "_" & Format(cislo + 1, k)
