@@ -32,8 +32,8 @@ Partial Module ModulePublic
     nazev2 = FrmKopieUlohy.CmbUloziste.Text
     dopr = FrmKopieUlohy.TextUloha.Text
     If dopr = "" Or nazev2 = "" Then Exit Sub
-    ' From here on, errors no longer jump to chyba; exceptions from the checks and the move reach
-    ' the caller.
+    ' From here on, errors no longer jump to chyba; exceptions from the checks reach the caller,
+    ' and a failed move is detected by the source folder check below.
     On Error GoTo 0
     cesta1 = nazevPuv & "\" & ulohanazev2
     cesta2 = nazev2 & "\" & dopr
@@ -46,7 +46,9 @@ Partial Module ModulePublic
       Exit Sub
     End If
     ulohaAktivace("D", True)
+    On Error Resume Next
     Directory.Move(cesta1, cesta2)
+    On Error GoTo 0
     ' A source folder that still exists means the move did not take effect.
     If Directory.Exists(cesta1) Then
       zprava(FrmMain.Text, "Úlohu """ & ulohanazev2 & """ nelze přejmenovat/přesunout!" & vbNewLine & "Některé soubory jsou pravděpodobně používány nebo chráněny proti zápisu.", False, False, "CRITICAL")
