@@ -60,24 +60,18 @@ Namespace Global.java.util.zip
 
     Public Class ZipEntry
         Private ReadOnly name As String
-        Private ReadOnly size As Long = -1
 
         Public Sub New(ByVal name As String)
             Me.name = name
-        End Sub
-
-        Friend Sub New(ByVal entry As ZipArchiveEntry)
-            name = entry.FullName
-            size = entry.Length
         End Sub
 
         Public Function getName() As String
             Return name
         End Function
 
-        ''' <summary>Uncompressed size; -1 for an entry not read from an archive.</summary>
-        Public Function getSize() As Long
-            Return size
+        ''' <summary>A folder entry's name ends with "/".</summary>
+        Public Function isDirectory() As Boolean
+            Return name.EndsWith("/")
         End Function
     End Class
 
@@ -96,7 +90,7 @@ Namespace Global.java.util.zip
             If current IsNot Nothing Then current.Dispose() : current = Nothing
             If Not entries.MoveNext() Then Return Nothing
             current = entries.Current.Open()
-            Return New ZipEntry(entries.Current)
+            Return New ZipEntry(entries.Current.FullName)
         End Function
 
         Public Function read(ByVal b As SByte()) As Integer

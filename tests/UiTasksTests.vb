@@ -318,7 +318,8 @@ Public Class UiTasksTests
     <Fact>
     Public Sub ExportAndImportThroughAFolderAndAZip()
         Dim app = NewFolder()
-        NewTask(app, "T1", "A;alfa;1" & vbLf)
+        ' An empty file without an extension comes back from the zip as a file.
+        File.WriteAllText(Path.Combine(NewTask(app, "T1", "A;alfa;1" & vbLf), "POZNAMKY"), "")
         Dim main = StartOn(app, "T1")
         Try
             Dim out = NewFolder()
@@ -342,6 +343,7 @@ Public Class UiTasksTests
                                  Function(f) Reply(f, "z:", "Soubor zip") OrElse PickPath(Dialog(main, "OpenFileDialog"), f, zip) OrElse Reply(f, "jako:", "T1ZIP"))
             Assert.Equal("Úloha ""T1"" byla importována" & vbCrLf & "jako ""T1ZIP"".", messages.Last())
             Assert.Equal("ID;NAZEV;HODNOTA" & vbLf & "A;alfa;1" & vbLf, File.ReadAllText(Path.Combine(app, "data", "T1ZIP", "vud.txt")))
+            Assert.True(File.Exists(Path.Combine(app, "data", "T1ZIP", "POZNAMKY")))
             Assert.Equal({"T1", "T1DIR", "T1ZIP", "UKAZKA"}, UiTests.Ctl(Of ListView)(main, "LstVarianta").Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(t) t))
         Finally
             main.Close()

@@ -73,7 +73,7 @@ Module ModuleZip
                     rootfolder = Mid(fn, 1, InStr(fn, "\") - 1)
                 Else
                     ' V ostatních záznamech soboru se jedná o nějaký plný název s adresářovou strukturou
-                    If InStr(fn, rootfolder & "\", vbTextCompare) = 0 Then
+                    If InStr(fn, rootfolder & "\", vbTextCompare) <> 1 Then
                         ' V seznamu souborů se vyskytuje jiná kořenová složka, než na počátku
                         FrmMsgBox.zprava(FrmMain.Text, "Data uložená v zip souboru nelze načíst." & vbCrLf & _
                              "Soubor zip musí obsahovat pouze jednu úlohu (složku)!", False, False, "CRITICAL")
@@ -110,7 +110,7 @@ Module ModuleZip
             If Not jeVeSlozce(fullfn, unzipfolder) Then GoTo errexit
 
             ' zjištění složky, do které se rozbalí
-            If ze.getSize > 0 Or Not InStr(fullfn, ".") = 0 Then
+            If Not ze.isDirectory() Then
                 ' adresář definován od začátku plným názvem souboru
                 fp = Mid(fullfn, 1, InStrRev(fullfn, "\"))
             Else
@@ -145,6 +145,9 @@ Module ModuleZip
 errexit:
         ' v případě chyby vymaže pracovní složku
         On Error Resume Next
+        If fos IsNot Nothing Then fos.close()
+        If zis IsNot Nothing Then zis.close()
+        If fis IsNot Nothing Then fis.close()
         My.Computer.FileSystem.DeleteDirectory(unzipfolder, FileIO.DeleteDirectoryOption.DeleteAllContents)
         unZip = "ERR"
 
@@ -234,6 +237,9 @@ errexit:
 errorzip:
         ' v případě chyby vymaže zip
         On Error Resume Next
+        If fis IsNot Nothing Then fis.close()
+        If zos IsNot Nothing Then zos.close()
+        If fos IsNot Nothing Then fos.close()
         My.Computer.FileSystem.DeleteFile(zipfile)
         doZip = "ERR"
 
