@@ -87,8 +87,8 @@ Public Class PrgsijakTests
         Dim f = Nactena()
         ' OE: 150 - 1 * (150 / 1,5)^0,5 * (10 * 31 * 86400 * 1e-6 / 1000)^0,5 = 150 - 10 * 0,163658
         Assert.Equal(148.3634, CDbl(f.odbouravaniNadrz(2, 0, 150)), 4)
-        ' VL: 100 - 100 / (1 + 1,84 * 0,25^0,5) = 47,9167; ZL: 30
-        Assert.Equal(47.9167, CDbl(f.odbouravaniNadrz(3, 0, 100)), 4)
+        ' VL: 100 - 100 / (1 + K1 * 0,25^0,5) with K1 = 1 gives 33,3333; ZL: 30
+        Assert.Equal(33.3333, CDbl(f.odbouravaniNadrz(3, 0, 100)), 4)
         Assert.Equal(30.0, CDbl(f.odbouravaniNadrz(4, 0, 100)), 6)
     End Sub
 

@@ -197,6 +197,10 @@ LabNacitatparametry:
         If ukoncit Then GoTo Err_Handler
         logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "zpracování parametrů", ProgressUk, LblUk, LblUkT, "", starttime, CStr(prgname))
 
+        ' příznak UI 
+        polepom = Parametry(2)
+        ' test, že hodnota je povolená, jinak "Y" 
+        If polepom <> "N" And polepom <> "P" Then polepom = "Y"
         ' kontrola existence adresáře s hlavní úlohou 
         adresarvar = Parametry(1)
         If Directory.Exists(adresarvar) = False Then
@@ -205,10 +209,6 @@ LabNacitatparametry:
         End If
         ' naplnění formu názvem spouštěče a název složky s úlohou 
         Text = prgfullname & " [" & Dir(adresarvar, FileAttribute.Directory) & "]"
-        ' příznak UI 
-        polepom = Parametry(2)
-        ' test, že hodnota je povolená, jinak "Y" 
-        If polepom <> "N" And polepom <> "P" Then polepom = "Y"
         ' zámek proti spuštění během výpočtu
         If Parametry(3) = "Y" Then
             paramlock = "Y"
@@ -644,7 +644,7 @@ LabNacitatparametry:
                     For i = 0 To UBound(iniradek)
                         poleproupd = 5 + ((i + 1) / (UBound(iniradek) + 1)) * 90
                         ' odstranění dat z datové tabulky
-                        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 50 / 100, "odstranění dat z tabulky " & Tabulky(i), ProgressUk, LblUk, LblUkT, souborlog, starttime, CStr(prgname))
+                        logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, poleproupd, "odstranění dat z tabulky " & Tabulky(i), ProgressUk, LblUk, LblUkT, souborlog, starttime, CStr(prgname))
                         ulohaRemove(iniradek(i), ulohapom, parpole2, Tabulky(i))
                     Next
                     GoTo Err_Handler_ControlledExit
@@ -843,6 +843,8 @@ Err_Handler:
         If nacitatparametry = True Then
             ukoncit = False
             Enabled = True
+            On Error GoTo -1
+            On Error GoTo Err_Handler
             GoTo LabNacitatparametry
         End If
 
