@@ -112,6 +112,7 @@ Public Class FrmParams
                         FileClose(1)
 
                     Catch Ex As Exception
+                        FileClose(1)
                     End Try
                 Else
                 End If
@@ -133,6 +134,7 @@ Public Class FrmParams
         ' Recolouring is needed even when Checked did not change, because the build in Tag may
         ' have.
         srcSeznamColors()
+        ListViewSrc_SelectedIndexChanged(ListViewSrc, EventArgs.Empty)
 
     End Sub
 
@@ -170,9 +172,8 @@ Public Class FrmParams
                 ' Pads short lines to eight fields so that indexes 1 to 7 exist and empty fields
                 ' read as empty text.
                 ReDim Preserve temp(7)
-                ' Lines are matched on code and type only, while the rewrite below matches code,
-                ' type and build.
-                If ((temp(1) = ListViewSrc.SelectedItems(0).Text) And (temp(2) = ListViewSrc.SelectedItems(0).SubItems(1).Text) And (temp(0) = "CODE")) Then
+                ' Lines are matched on code, type and build, as in the rewrite below.
+                If ((temp(1) = ListViewSrc.SelectedItems(0).Text) And (temp(2) = ListViewSrc.SelectedItems(0).SubItems(1).Text) And (temp(3) = ListViewSrc.SelectedItems(0).SubItems(2).Text) And (temp(0) = "CODE")) Then
                     FrmEdit.TxtUloKod.Text = temp(1)
                     FrmEdit.CmbUloTyp.Text = temp(2)
                     FrmEdit.CmbUloSest.Text = temp(3)
@@ -180,7 +181,7 @@ Public Class FrmParams
                     FrmEdit.TxtUloDt.Text = temp(5)
                     FrmEdit.TxtUloPref.Text = temp(6)
                     FrmEdit.TxtUloPozn.Text = Replace(temp(7), "~", vbCrLf)
-                ElseIf ((temp(1) = ListViewSrc.SelectedItems(0).Text) And (temp(2) = ListViewSrc.SelectedItems(0).SubItems(1).Text) And (temp(0) = "DATA")) Then
+                ElseIf ((temp(1) = ListViewSrc.SelectedItems(0).Text) And (temp(2) = ListViewSrc.SelectedItems(0).SubItems(1).Text) And (temp(3) = ListViewSrc.SelectedItems(0).SubItems(2).Text) And (temp(0) = "DATA")) Then
                     itemtemp = New ListViewItem
                     itemtemp.Text = temp(4)
                     itemtemp.SubItems.Add(temp(5))
@@ -237,8 +238,8 @@ Public Class FrmParams
                 Next
                 FileClose(1)
 
-                ' The selection still holds the values from before the reload.
-                srcSeznam(ListViewSrc.SelectedItems(0).Text, ListViewSrc.SelectedItems(0).SubItems(1).Text, ListViewSrc.SelectedItems(0).SubItems(2).Text)
+                ' The edited store is reselected by the values just written.
+                srcSeznam(FrmEdit.TxtUloKod.Text, FrmEdit.CmbUloTyp.Text, FrmEdit.CmbUloSest.Text)
             End If
 
         End If
@@ -454,6 +455,7 @@ nova:
 
     Private Sub ChkSestaveni_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkSestaveni.CheckedChanged
         srcSeznamColors()
+        ListViewSrc_SelectedIndexChanged(ListViewSrc, EventArgs.Empty)
     End Sub
 
     Private Sub BtnNstloadrcfg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnNstloadrcfg.Click
