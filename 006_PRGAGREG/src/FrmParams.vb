@@ -59,7 +59,9 @@ Public Class FrmParams
             Dim soubor_sem As Object
             ' Me.Tag must hold the cfg file path. Under On Error Resume Next, a failing statement
             ' is skipped and the next one runs.
+            Err.Clear()
             FileOpen(1, souborcfg, OpenMode.Input, OpenAccess.Default, OpenShare.Default)
+            If Err.Number <> 0 Then Exit Sub
             Do Until EOF(1) = True
                 soubor = LineInput(1)
                 popis = Split(soubor, "#")
