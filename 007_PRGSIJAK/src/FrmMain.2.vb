@@ -288,9 +288,9 @@ CHYBA:
 
                     If (kod = -999999) Then GoTo CHYBA
 
-                    ' This equals mtok / (1 + 1.84 * sqrt(deltav)). For example, deltav = 0.25
-                    ' gives 1.84 * 0.5 = 0.92, leaving about 0.52 of mtok.
-                    retlatky = mtok * (1 - (1.84 * deltav ^ 0.5) / (1 + (1.84 * deltav ^ 0.5)))
+                    ' This equals mtok / (1 + kod * sqrt(deltav)). For example, kod = 1.84 and deltav = 0.25
+                    ' give 1.84 * 0.5 = 0.92, leaving about 0.52 of mtok.
+                    retlatky = mtok * (1 - (kod * deltav ^ 0.5) / (1 + (kod * deltav ^ 0.5)))
 
                     If retlatky > mtok Then retlatky = mtok
 
