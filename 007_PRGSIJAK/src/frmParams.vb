@@ -44,7 +44,6 @@ Public Class FrmParams
     End Sub
 
     Private Sub MenuLULog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuLULog.Click
-        On Error Resume Next
         ' Tag must hold the path of the cfg file before this menu is used.
         souborcfg = Me.Tag
         If File.Exists(souborcfg) = False Then
@@ -52,18 +51,24 @@ Public Class FrmParams
             Exit Sub
         End If
         Dim radky, cast, nazevlogsoub
-        FileOpen(1, souborcfg, OpenMode.Input)
-        While Not EOF(1)
-            radky = LineInput(1)
-            cast = Split(radky, "#")
-            ' Only lines that start with FILE#@LOG# match. The third #-field is the log file name,
-            ' so "FILE#@LOG#run.log" gives run.log under the data folder. If several lines match,
-            ' the last one wins.
-            If (InStr(radky, "FILE#@LOG#", CompareMethod.Text)) = 1 Then
-                nazevlogsoub = TxtData.Text + "\" + cast(2)
-            End If
-        End While
-        FileClose(1)
+        Try
+            FileOpen(1, souborcfg, OpenMode.Input)
+            While Not EOF(1)
+                radky = LineInput(1)
+                cast = Split(radky, "#")
+                ' Only lines that start with FILE#@LOG# match. The third #-field is the log file name,
+                ' so "FILE#@LOG#run.log" gives run.log under the data folder. If several lines match,
+                ' the last one wins.
+                If (InStr(radky, "FILE#@LOG#", CompareMethod.Text)) = 1 Then
+                    nazevlogsoub = TxtData.Text + "\" + cast(2)
+                End If
+            End While
+        Catch ex As Exception
+            DLLTOOLS.FrmMsgBox.zprava(Me.Text, "Konfigurační soubor aplikace cfg nelze přečíst !", False, False, "CRITICAL")
+            Exit Sub
+        Finally
+            FileClose(1)
+        End Try
         DLLTOOLS.FrmFileView.fileView(MenuLULog.Text, nazevlogsoub, True, Me)
     End Sub
 
