@@ -79,7 +79,7 @@ Public Class FrmParams
     Private Sub MenuLULog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuLULog.Click
         Dim s1 As Object, s2 As Object, p As String, sFileName As Object
 
-        On Error Resume Next
+        On Error GoTo Chyba
 
         ' Tag holds the path of the cfg file. The log name is the third #-field of the line that
         ' starts with FILE#@LOG# (case ignored) and is taken relative to the data folder. If
@@ -102,6 +102,10 @@ Public Class FrmParams
         FileClose(1)
 
         FrmFileView.fileView(MenuLULog.Text, sFileName, True, Me)
+        Exit Sub
+Chyba:
+        FileClose(1)
+        FrmMsgBox.zprava(Me.Text, "Chyba při čtení konfiguračního souboru: " & Err.Description, False, False, "CRITICAL")
     End Sub
 
     Private Sub LblHead_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LblHead.MouseDown
