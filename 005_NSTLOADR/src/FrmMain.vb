@@ -369,6 +369,9 @@ REPEAT:
 
         logtext = ClassProgress.zpracProgress(startproc, 0, "zpracování parametrů", ProgressUk, LblUk, LblUkT, "", starttime, prgname)
 
+        Dim dvs = (vtdarr(2))
+        ' Any mode other than N or P counts as interactive.
+        If dvs <> "N" And dvs <> "P" Then dvs = "Y"
         adresarvar = vtdarr(1)
         If System.IO.Directory.Exists(adresarvar) = False Then
             logtext = "Chybné parametry volání programu (neplatná složka hlavní úlohy) !"
@@ -377,9 +380,6 @@ REPEAT:
 
         Me.Text = prgfullname & " [" & Dir(adresarvar, FileAttribute.Directory) & "]"
 
-        Dim dvs = (vtdarr(2))
-        ' Any mode other than N or P counts as interactive.
-        If dvs <> "N" And dvs <> "P" Then dvs = "Y"
         If vtdarr(3) = "Y" Then
             paramlock = "Y"
         Else

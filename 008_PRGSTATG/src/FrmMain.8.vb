@@ -128,6 +128,9 @@ LabNacitatparametry:
         If ukoncit Then GoTo Err_Handler
         logtext = DLLTOOLS.ClassProgress.zpracProgress(startproc, 0, "zpracování parametrů", ProgressUk, LblUk, LblUkT, "", starttime, CStr(prgname))
 
+        ' příznak UI 
+        polepom = Parametry(2)
+        If polepom <> "N" And polepom <> "P" Then polepom = "Y"
         ' kontrola existence adresáře s úlohou 
         adresarvar = Parametry(1)
         If Directory.Exists(adresarvar) = False Then
@@ -135,9 +138,6 @@ LabNacitatparametry:
             GoTo Err_Handler
         End If
         Text = prgfullname & " [" & Dir(adresarvar, FileAttribute.Directory) & "]"
-        ' příznak UI 
-        polepom = Parametry(2)
-        If polepom <> "N" And polepom <> "P" Then polepom = "Y"
         ' zámek proti spuštění během výpočtu
         If Parametry(3) = "Y" Then
             paramlock = "Y"
