@@ -211,6 +211,8 @@ Err_Handler:
         If nacitatparametry = True Then
             ukoncit = False
             Enabled = True
+            On Error GoTo -1
+            On Error GoTo Err_Handler
             GoTo LabNacitatparametry
         End If
 

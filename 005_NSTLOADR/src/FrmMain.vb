@@ -720,6 +720,8 @@ serror:
             ' In dialog mode a failure returns to the dialog instead of ending.
             ukoncit = False
             Me.Enabled = True
+            On Error GoTo -1
+            On Error GoTo serror
             GoTo REPEAT
         End If
 
