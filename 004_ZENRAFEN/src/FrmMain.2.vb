@@ -54,8 +54,8 @@ Partial Public Class FrmMain
             starttime = Now
             ' Without these arguments the window sits in the bottom-right corner of the working
             ' area.
-            Left = Screen.PrimaryScreen.WorkingArea.Width - Width
-            Top = Screen.PrimaryScreen.WorkingArea.Height - Height
+            Left = Screen.PrimaryScreen.WorkingArea.Right - Width
+            Top = Screen.PrimaryScreen.WorkingArea.Bottom - Height
         End If
 
         Show()

@@ -138,8 +138,8 @@ Public Class FrmMain
         Else
             startproc = 0
             starttime = Now
-            Me.Left = Screen.PrimaryScreen.WorkingArea.Width - Me.Width
-            Me.Top = Screen.PrimaryScreen.WorkingArea.Height - Me.Height
+            Me.Left = Screen.PrimaryScreen.WorkingArea.Right - Me.Width
+            Me.Top = Screen.PrimaryScreen.WorkingArea.Bottom - Me.Height
         End If
 
         Me.Show()

@@ -42,8 +42,8 @@ Partial Public Class FrmMain
         Else
             startproc = 0
             starttime = Now
-            Left = Screen.PrimaryScreen.WorkingArea.Width - Width
-            Top = Screen.PrimaryScreen.WorkingArea.Height - Height
+            Left = Screen.PrimaryScreen.WorkingArea.Right - Width
+            Top = Screen.PrimaryScreen.WorkingArea.Bottom - Height
         End If
 
         Show()
