@@ -41,7 +41,12 @@ Public Class FrmParams
             Exit Sub
         End If
 
+        Err.Clear()
         FileOpen(1, soubor, OpenMode.Input)
+        If Err.Number <> 0 Then
+            FrmMsgBox.zprava(Me.Text, "Konfigurační soubor aplikace cfg nelze otevřít !", False, False, "CRITICAL")
+            Exit Sub
+        End If
         Do While Not EOF(1)
             temp = LineInput(1)
             itemtemp = Split(temp, "#")
