@@ -101,9 +101,7 @@ err_:
 
                   napSoubor = adresarexe & "\" & typ
 
-                  ' The ".pdf" test looks for the text anywhere in the path, ignoring case, not
-                  ' only at the end.
-                  If System.IO.File.Exists(napSoubor) And InStr(napSoubor, ".pdf", CompareMethod.Text) > 0 Then
+                  If System.IO.File.Exists(napSoubor) And LCase(System.IO.Path.GetExtension(napSoubor)) = ".pdf" Then
                         FrmFileView.fileView("Nápověda/dokumentace", napSoubor, False, FrmMain)
 
                   ElseIf System.IO.File.Exists(napSoubor) Then
