@@ -1,6 +1,79 @@
 Partial Class FrmConfig
     Inherits System.Windows.Forms.Form
 
+    Friend WithEvents TabUlohaCopycompare As System.Windows.Forms.TabPage
+    Friend WithEvents DGUlohaCopycompare As System.Windows.Forms.DataGridView
+    Friend WithEvents TabUlohaHelp As System.Windows.Forms.TabPage
+    Friend WithEvents DGUlohaHelp As System.Windows.Forms.DataGridView
+    Friend WithEvents TabUlohaRun As System.Windows.Forms.TabPage
+    Friend WithEvents DGUlohaRun As System.Windows.Forms.DataGridView
+    Friend WithEvents TabUlohaEdit As System.Windows.Forms.TabPage
+    Friend WithEvents DGUlohaEdit As System.Windows.Forms.DataGridView
+    Friend WithEvents TabUloha As System.Windows.Forms.TabPage
+    Friend WithEvents DGUloha As System.Windows.Forms.DataGridView
+    Friend WithEvents TabStat As System.Windows.Forms.TabPage
+    Friend WithEvents DGStat As System.Windows.Forms.DataGridView
+    Friend WithEvents TabGrafCode As System.Windows.Forms.TabPage
+    Friend WithEvents DGGrafcode As System.Windows.Forms.DataGridView
+    Friend WithEvents TabGraf As System.Windows.Forms.TabPage
+    Friend WithEvents DGGraf As System.Windows.Forms.DataGridView
+    Friend WithEvents TabCode As System.Windows.Forms.TabPage
+    Friend WithEvents DGCode As System.Windows.Forms.DataGridView
+    Friend WithEvents TabFile As System.Windows.Forms.TabPage
+    Friend WithEvents DGFile As System.Windows.Forms.DataGridView
+    Friend WithEvents TabUISpravaUloh As System.Windows.Forms.TabPage
+    Friend WithEvents TabsConfig As System.Windows.Forms.TabControl
+    Friend WithEvents DGUI As System.Windows.Forms.DataGridView
+    Friend WithEvents DGStatCol1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGStatCol2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGStatCol3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGGrafCol1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGGrafCol2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGGrafCol3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGCodeCol1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGCodeCol2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGCodeCol3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGCodeCol4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PanelDM As System.Windows.Forms.Panel
+    Friend WithEvents BtnDMC As System.Windows.Forms.Button
+    Friend WithEvents BtnDMT As System.Windows.Forms.Button
+    Friend WithEvents BtnDMS As System.Windows.Forms.Button
+    Friend WithEvents BtnSDMT As System.Windows.Forms.Button
+    Friend WithEvents BtnSDMS As System.Windows.Forms.Button
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents BtnSaveCfg As System.Windows.Forms.Button
+    Friend WithEvents DGUICol1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGUICol2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGUICol3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TabSestaveni As System.Windows.Forms.TabPage
+    Friend WithEvents DGSestaveni As System.Windows.Forms.DataGridView
+    Friend WithEvents DGUlohaCol1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGUlohaCol2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGUlohaCol3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGUlohaCol4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TabUlohaMenu As System.Windows.Forms.TabPage
+    Friend WithEvents DGUlohaMenu As System.Windows.Forms.DataGridView
+    Friend WithEvents TabCodeDef As System.Windows.Forms.TabPage
+    Friend WithEvents DGCodeDef As System.Windows.Forms.DataGridView
+    Friend WithEvents DGCodeDefCol1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGCodeDefCol2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGCodeDefCol3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGFileCol1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGFileCol6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGFileCol2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGFileCol5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGFileCol3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGFileCol7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGFileCol4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGFileCol8 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGFileCol9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGFileCol10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGFileCol11 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TabProjektWebmap As System.Windows.Forms.TabPage
+    Friend WithEvents DGProjektWebmap As System.Windows.Forms.DataGridView
+    Friend WithEvents DGProjektWebmapCol1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGProjektWebmapCol2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DGProjektWebmapCol3 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DGProjektWebmapCol4 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DGProjektWebmapCol5 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents SplitContainerHead As System.Windows.Forms.SplitContainer
@@ -70,5 +143,4 @@ Partial Class FrmConfig
     Friend WithEvents DGUlohamenuCol2 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DGUlohamenuCol3 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DGUlohamenuCol4 As System.Windows.Forms.DataGridViewTextBoxColumn
-
 End Class
