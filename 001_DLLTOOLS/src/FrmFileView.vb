@@ -56,7 +56,7 @@ Public Class FrmFileView
     End Sub
 
     'zmena nazvu formu
-    Private Sub FrmMain_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.TextChanged
+    Private Sub FrmFileView_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.TextChanged
         ' The form has no border, so the header label is its visible title.
         LblHead.Text = Text
     End Sub

@@ -53,7 +53,7 @@ Partial Public Class FrmConfig
         rs = False
     End Sub
     '*************************************************************************************
-    Private Sub FrmMain_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
+    Private Sub FrmConfig_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
         ' LblHead acts as the title bar, so it mirrors the form caption.
         LblHead.Text = Me.Text
     End Sub

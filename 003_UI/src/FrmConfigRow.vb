@@ -55,7 +55,7 @@ Public Class FrmConfigRow
         rs = False
     End Sub
 
-    Private Sub FrmMain_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
+    Private Sub FrmConfigRow_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
         ' The borderless form has no title bar, so the header label shows its text.
         LblHead.Text = Me.Text
     End Sub

@@ -56,7 +56,7 @@ Public Class FrmConfigRowA
         rs = False
     End Sub
 
-    Private Sub FrmMain_TextChanged( ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
+    Private Sub FrmConfigRowA_TextChanged( ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
         ' The form is borderless, so the header label shows its title.
         Me.LblHead.Text = Me.Text
     End Sub

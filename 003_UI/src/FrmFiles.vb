@@ -50,7 +50,7 @@ Public Class FrmFiles
     ''' <summary>
     ''' The form has no border, so the head label shows the title.
     ''' </summary>
-    Private Sub FrmMain_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.TextChanged
+    Private Sub FrmFiles_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.TextChanged
         Me.LblHead.Text = Me.Text
     End Sub
 

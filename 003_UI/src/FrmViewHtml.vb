@@ -46,7 +46,7 @@ Public Class FrmViewHtml
     Private Sub LblResize_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LblResize.MouseUp
         rs = False
     End Sub
-    Private Sub FrmMain_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.TextChanged
+    Private Sub FrmViewHtml_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.TextChanged
         Me.LblHead.Text = Me.Text                    'Zobrazení názvu formuláře v hlavičce na pozadí hlavičky
     End Sub
 
