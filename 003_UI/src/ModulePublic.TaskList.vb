@@ -116,7 +116,7 @@ Partial Module ModulePublic
             If Directory.Exists(FrmMain.LstUloziste.SelectedItems(0).Text) = True Then
                 FrmMain.LstVarianta.Enabled = False
 
-                Dim dirs As Object() = Directory.GetDirectories(CType(FrmMain.LstUloziste.SelectedItems(0).Text, String))
+                Dim dirs As Object() = Directory.GetDirectories(FrmMain.LstUloziste.SelectedItems(0).Text)
                 Dim i As Object, subDir As Object
                 For i = 0 To UBound(dirs)
                     ' Only subfolders holding the info file count as tasks. Dir gives the
@@ -135,7 +135,7 @@ Partial Module ModulePublic
                         Do While Not EOF(1)
                             ' Info lines read as KEY#value, so "DATUM#value" gives radky(0) =
                             ' "DATUM".
-                            Dim radky As Object = Split(CType(LineInput(1), String), "#", , CompareMethod.Binary)
+                            Dim radky As Object = Split(LineInput(1), "#", , CompareMethod.Binary)
                             If CStr(radky(0)) = "SESTAVENI" Then
                                 ' A task built for a type other than uimode is greyed, and its Tag
                                 ' keeps that type. Matching tasks keep an empty Tag.
@@ -198,7 +198,7 @@ Partial Module ModulePublic
             ' Scroll so that up to three tasks below the selection show. For example, index 5 of 7
             ' items gives 8, which is clamped to the last index 6.
             Dim pozice As Object = FrmMain.LstVarianta.SelectedItems(0).Index + 3
-            If pozice > CInt(FrmMain.LstVarianta.Items.Count - 1) Then pozice = CType((FrmMain.LstVarianta.Items.Count - 1), Object)
+            If pozice > FrmMain.LstVarianta.Items.Count - 1 Then pozice = FrmMain.LstVarianta.Items.Count - 1
             FrmMain.LstVarianta.Items.Item(CInt(pozice)).EnsureVisible()
         End If
 

@@ -125,11 +125,11 @@ Public Class FrmParams
 
             If ChkSestaveni.Tag <> "" Then
                 ' Finding a build always turns the check back on, overriding any earlier untick.
-                CType(ChkSestaveni, CheckBox).Checked = True
+                ChkSestaveni.Checked = True
                 ChkSestaveni.Enabled = True
                 ChkSestaveni.Text = "Kontrola shody sestavení [" & ChkSestaveni.Tag & "]"
             Else
-                CType(ChkSestaveni, CheckBox).Checked = False
+                ChkSestaveni.Checked = False
                 ChkSestaveni.Enabled = False
                 ChkSestaveni.Text = "Kontrola shody sestavení"
             End If
@@ -376,7 +376,7 @@ nova:
 
         For i = 0 To ListViewSrc.Items.Count - 1
 
-            If (CType(ChkSestaveni, CheckBox).Checked = True And ChkSestaveni.Tag <> "" And ListViewSrc.Items(i).SubItems(2).Text <> ChkSestaveni.Tag And ListViewSrc.Items(i).SubItems(2).Text <> "") Or (ListViewSrc.Items(i).SubItems(1).Text <> "D" And ListViewSrc.Items(i).SubItems(1).Text <> "U") Then
+            If (ChkSestaveni.Checked = True And ChkSestaveni.Tag <> "" And ListViewSrc.Items(i).SubItems(2).Text <> ChkSestaveni.Tag And ListViewSrc.Items(i).SubItems(2).Text <> "") Or (ListViewSrc.Items(i).SubItems(1).Text <> "D" And ListViewSrc.Items(i).SubItems(1).Text <> "U") Then
 
                 ListViewSrc.Items(i).ForeColor = Color.Gray
             Else
