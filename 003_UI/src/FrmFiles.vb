@@ -90,7 +90,7 @@ Public Class FrmFiles
     End Sub
 
     Private Sub LstBoxText_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles LstBoxText.DoubleClick
-        Dim Tag As Object
+        Dim pozice As Object
 
         If LstBoxText.SelectedIndex < 0 Then Exit Sub
 
@@ -109,9 +109,9 @@ Public Class FrmFiles
                 Vysledek = "+" & Vysledek
             End If
             ' Removing and reinserting at the same index keeps the list order.
-            Tag = LstBoxText.SelectedIndex
-            LstBoxText.Items.RemoveAt(CInt(Tag))
-            LstBoxText.Items.Insert(CInt(Tag), NUmber & " " & Vysledek)
+            pozice = LstBoxText.SelectedIndex
+            LstBoxText.Items.RemoveAt(CInt(pozice))
+            LstBoxText.Items.Insert(CInt(pozice), NUmber & " " & Vysledek)
         End If
     End Sub
 End Class
