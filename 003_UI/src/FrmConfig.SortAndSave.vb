@@ -18,42 +18,42 @@ Partial Public Class FrmConfig
         ' If the selected tab matches no case, retcode is never set and the error message below
         ' does not appear.
         Dim retcode
-        Dim dgrazeny As DataGridView = Nothing
         Select Case TabsConfig.SelectedTab.Name
             Case TabUISpravaUloh.Name
-                retcode = raditDataGrid(DGUI, "0;1", "C;C", "A;A") : dgrazeny = DGUI
+                retcode = raditDataGrid(DGUI, "0;1", "C;C", "A;A")
             Case TabSestaveni.Name
-                retcode = raditDataGrid(DGSestaveni, "0", "C", "A") : dgrazeny = DGSestaveni
+                retcode = raditDataGrid(DGSestaveni, "0", "C", "A")
             Case TabFile.Name
-                retcode = raditDataGrid(DGFile, "1;0", "C;C", "A;A") : dgrazeny = DGFile
+                retcode = raditDataGrid(DGFile, "1;0", "C;C", "A;A")
             Case TabCodeDef.Name
-                retcode = raditDataGrid(DGCodeDef, "0", "C", "A") : dgrazeny = DGCodeDef
+                retcode = raditDataGrid(DGCodeDef, "0", "C", "A")
             Case TabCode.Name
-                retcode = raditDataGrid(DGCode, "0;1", "C;C", "A;A") : dgrazeny = DGCode
+                retcode = raditDataGrid(DGCode, "0;1", "C;C", "A;A")
             Case TabGraf.Name
-                retcode = raditDataGrid(DGGraf, "0;1", "C;C", "A;A") : dgrazeny = DGGraf
+                retcode = raditDataGrid(DGGraf, "0;1", "C;C", "A;A")
             Case TabGrafCode.Name
-                retcode = raditDataGrid(DGGrafcode, "0;1", "C;C", "A;A") : dgrazeny = DGGrafcode
+                retcode = raditDataGrid(DGGrafcode, "0;1", "C;C", "A;A")
             Case TabStat.Name
-                retcode = raditDataGrid(DGStat, "0", "C", "A") : dgrazeny = DGStat
+                retcode = raditDataGrid(DGStat, "0", "C", "A")
             Case TabStatCode.Name
-                retcode = raditDataGrid(DGStatcode, "0;1", "C;C", "A;A") : dgrazeny = DGStatcode
+                retcode = raditDataGrid(DGStatcode, "0;1", "C;C", "A;A")
             Case TabUloha.Name
-                retcode = raditDataGrid(DGUloha, "0", "C", "A") : dgrazeny = DGUloha
+                retcode = raditDataGrid(DGUloha, "0", "C", "A")
             Case TabUlohaMenu.Name
-                retcode = raditDataGrid(DGUlohaMenu, "0;1", "C;C", "A;A") : dgrazeny = DGUlohaMenu
+                retcode = raditDataGrid(DGUlohaMenu, "0;1", "C;C", "A;A")
             Case TabUlohaEdit.Name
-                retcode = raditDataGrid(DGUlohaEdit, "0;1", "C;N", "A;A") : dgrazeny = DGUlohaEdit
+                retcode = raditDataGrid(DGUlohaEdit, "0;1", "C;N", "A;A")
             Case TabUlohaRun.Name
-                retcode = raditDataGrid(DGUlohaRun, "0;1", "C;N", "A;A") : dgrazeny = DGUlohaRun
+                retcode = raditDataGrid(DGUlohaRun, "0;1", "C;N", "A;A")
             Case TabUlohaHelp.Name
-                retcode = raditDataGrid(DGUlohaHelp, "0;1", "C;N", "A;A") : dgrazeny = DGUlohaHelp
+                retcode = raditDataGrid(DGUlohaHelp, "0;1", "C;N", "A;A")
             Case TabUlohaCopycompare.Name
-                retcode = raditDataGrid(DGUlohaCopycompare, "0;1", "C;C", "A;A") : dgrazeny = DGUlohaCopycompare
+                retcode = raditDataGrid(DGUlohaCopycompare, "0;1", "C;C", "A;A")
             Case TabProjektWebmap.Name
-                retcode = raditDataGrid(DGProjektWebmap, "0", "C", "A") : dgrazeny = DGProjektWebmap
+                retcode = raditDataGrid(DGProjektWebmap, "0", "C", "A")
         End Select
         'přesunuju focus z headeru, jinak na něm zůstane, a nechci aby tam vypadalo jako by byl vybraný
+        Dim dgrazeny As DataGridView = TabsConfig.SelectedTab.Controls.OfType(Of DataGridView)().FirstOrDefault()
         If dgrazeny IsNot Nothing Then dgrazeny.Select()
         Me.Cursor = Cursors.Default
         ' A return code of -1 from raditDataGrid is treated as a failed sort.
