@@ -69,6 +69,7 @@ Partial Public Class UiTests
             ' both dialogs; the row dialog counts the list's values as it changes.
             Dim columns = files.Columns("DGFileCol3").Index
             Dim counted As Object = Nothing
+            Dim escapes = 0
             Dim timer = Answering(Sub(f)
                                       If f.Name = "FrmConfigRowA" Then
                                           Ctl(Of DataGridView)(f, "DGRowA").Rows(2).Cells(1).Value = "HODNOTA;POZNAMKA"
@@ -76,18 +77,25 @@ Partial Public Class UiTests
                                       ElseIf f.Name = "FrmConfigRow" AndAlso f.Tag Is Nothing Then
                                           f.Tag = "EDITING"
                                           Dim row = Ctl(Of DataGridView)(f, "DGRow")
-                                          row.CurrentCell = row.Rows(columns).Cells(1)
                                           f.BeginInvoke(Sub()
+                                                            ' Escape with no current cell asks nothing.
+                                                            row.CurrentCell = Nothing
+                                                            Raise(f, "DGRow_KeyUp", New KeyEventArgs(Keys.Escape))
+                                                            row.CurrentCell = row.Rows(columns).Cells(1)
                                                             Modul.GetMethod("editConfigRowA").Invoke(Nothing, {columns})
                                                             counted = row.Rows(columns).Cells(2).Value
                                                             Raise(f, "LblCloseOk_Click")
                                                         End Sub)
                                       ElseIf f.Name = "FrmMsgBox" Then
                                           Ctl(Of Button)(f, "BtnYes").PerformClick()
+                                      ElseIf f.Text = "Zrušit změny" Then
+                                          escapes += 1
+                                          f.Close()
                                       End If
                                   End Sub)
             Modul.GetMethod("editConfigRow").Invoke(Nothing, {files, Array.IndexOf(codes(), "VUD")})
             Assert.Equal(4, counted)
+            Assert.Equal(0, escapes)
             Ctl(Of Button)(config, "BtnSaveCfg").PerformClick()
             timer.Stop()
 

@@ -73,9 +73,10 @@ Public Class FrmConfigRow
     End Sub
 
     Private Sub DGRow_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DGRow.KeyUp
-        On Error Resume Next
-        ' The cell's Tag holds the original value, and Escape acts only on editable cells; On
-        ' Error Resume Next skips any failing step.
+        On Error GoTo konec
+        ' The cell's Tag holds the original value, and Escape acts only on editable cells. A
+        ' failing step, such as no current cell or values that can't be compared, ends the
+        ' handler without a message.
         If Not DGRow.CurrentCell.ReadOnly And e.KeyCode = Keys.Escape Then
             Dim nm As Object = DGRow.CurrentRow.Cells(0).Value
             If DGRow.CurrentCell.Value = DGRow.CurrentCell.Tag Then
@@ -87,5 +88,6 @@ Public Class FrmConfigRow
                 End If
             End If
         End If
+konec:
     End Sub
 End Class
