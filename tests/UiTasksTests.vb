@@ -487,6 +487,7 @@ Public Class UiTasksTests
         NewTask(app, "T2", "VD01;a;1" & vbLf & "VD02;b;8" & vbLf & "VD04;d;4" & vbLf)
         NewTask(app, "T3", "VD01;a;1" & vbLf & "VD05;e;5" & vbLf)
         NewTask(app, "T4", "VD01;a;1" & vbLf & "VD02;b;8" & vbLf)
+        NewTask(app, "T5", "VD01;a;1" & vbLf & "VD02;b;7" & vbLf & "VD03;c;3" & vbLf & "VD06;f;6" & vbLf)
         Dim main = StartOn(app, "T1")
         Try
             UiTests.Modul.GetField("souborcomp").SetValue(Nothing, app & "\usr\compare.tmp")
@@ -498,6 +499,9 @@ Public Class UiTasksTests
             Assert.Contains("nalezeno 3 rozdílných záznamů", messages.Single())
             ' VD03 lies past every row of T4, whose rows are all matched.
             Assert.Contains("0000002: úloha 1 ;VD03;c;3", rows(Compare(main, "T4", messages, True)))
+            ' T5 is T1 with one more line at the end.
+            Assert.Equal({"0000001: úloha 1 ;záznam v úloze 1 nenalezen", "0000001: úloha 2 ;VD06;f;6", "Rozdíly: počet záznamů 1 (z toho rozdílné existující záznamy: 0)"},
+                         rows(Compare(main, "T5", messages, True)))
             SelectTask(main, "T3")
             Assert.Equal({"0000001: úloha 1 ;VD05;e;5", "0000001: úloha 2 ;záznam v úloze 2 nenalezen", "0000002: úloha 1 ;záznam v úloze 1 nenalezen", "0000002: úloha 2 ;VD02;b;7",
                           "0000003: úloha 1 ;záznam v úloze 1 nenalezen", "0000003: úloha 2 ;VD03;c;3", "Rozdíly: počet záznamů 3 (z toho rozdílné existující záznamy: 0)"},

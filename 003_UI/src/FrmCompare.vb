@@ -250,14 +250,15 @@ Public Class FrmCompare
                 Odl2 = Odl2 + 1
             End If
 
-            ' Quick pass by line position. A line present in only one file pairs with "" and is
-            ' not counted, so OdlNo stays 0 when the only difference is extra lines at the end.
+            ' Quick pass by line position. Empty lines are never counted as differing, but while
+            ' one file has lines left after the other has ended, each counts.
             If r2 <> "" And r3 <> "" And r2 <> r3 Then
                 OdlNo = OdlNo + 1
             End If
             If EOF(11) And EOF(12) Then
                 Exit Do
             End If
+            If EOF(11) <> EOF(12) Then OdlNo = OdlNo + 1
             ' True only when jpom is a multiple of 5000.
             If jpom / 5000 = Round(jpom / 5000) Then 'kazdych 5000 radku progress
                 FrmMain.LblUkN.Text = "[1/2] " & jpom
