@@ -638,15 +638,18 @@ Partial Module ModulePublic
                                 If (typ <> "CHECK") And (change = False Or filter <> "") Then
                                     ClassProgress.zpracProgress("1/1", steptime, "kontrola tabulky " & ulohasoubory(1, i), FrmMain.ProgressUk, FrmMain.LblUk, FrmMain.LblUkT, "", starttime, aktnazev)
                                     Dim sfile = ClassIO.nacistSouborF(sourcefile, ulohasoubory(3, i), "", odd, -1, "", filter, FrmMain.LblUkN)
+                                    ' A table that can't be read comes back with no columns and is
+                                    ' left as it is.
                                     If UBound(sfile) = -1 Then
                                         log(adrtimp & "\" & fsouborlog, True, False, "! chyba při pokusu o načtení tabulky " & ulohasoubory(1, i) & " (soubor " & ulohasoubory(2, i) & "), obsah tabulky nebylo možné opravit !")
                                         varupozorneni = True
-                                    End If
-                                    ClassProgress.zpracProgress("1/1", steptime, "zápis změn do tabulky " & ulohasoubory(1, i), FrmMain.ProgressUk, FrmMain.LblUk, FrmMain.LblUkT, "", starttime, aktnazev)
-                                    Dim zapis = ClassIO.zapsatSoubor(sfile, sourcefile, False, odd, "ALL", ulohasoubory(3, i), FrmMain.LblUkN)
-                                    If zapis = -1 Then
-                                        log(adrtimp & "\" & fsouborlog, True, False, "! chyba při pokusu o uložení tabulky " & ulohasoubory(1, i) & " (soubor " & ulohasoubory(2, i) & "), opravy tabulky nebylo možné uložit !")
-                                        varupozorneni = True
+                                    Else
+                                        ClassProgress.zpracProgress("1/1", steptime, "zápis změn do tabulky " & ulohasoubory(1, i), FrmMain.ProgressUk, FrmMain.LblUk, FrmMain.LblUkT, "", starttime, aktnazev)
+                                        Dim zapis = ClassIO.zapsatSoubor(sfile, sourcefile, False, odd, "ALL", ulohasoubory(3, i), FrmMain.LblUkN)
+                                        If zapis = -1 Then
+                                            log(adrtimp & "\" & fsouborlog, True, False, "! chyba při pokusu o uložení tabulky " & ulohasoubory(1, i) & " (soubor " & ulohasoubory(2, i) & "), opravy tabulky nebylo možné uložit !")
+                                            varupozorneni = True
+                                        End If
                                     End If
                                     If change = False Then
                                         log(adrtimp & "\" & fsouborlog, True, False, "! upozornění: struktura tabulky " & ulohasoubory(1, i) & " byla upravena podle definice datového modelu !")
