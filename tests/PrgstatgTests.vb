@@ -46,13 +46,17 @@ Public Class PrgstatgTests
     <Fact>
     Public Sub CaryPrekroceniTakesTheSeasonOfEachProfile()
         ' A lies outside April to September, B within it; B's curve reads the Qa of prfjevhlg record 0.
+        ' C has ten records, so 5 % lies above its first rank and is taken from ranks 1 and 2.
         Dim vs = ""
         For k = 1 To 14
             Dim q = (150 - 10 * k).ToString()
             vs &= Radek("A", {1, 2, 3, 10, 11, 12}(k Mod 6), "5=" & k, "7=" & k, "8=" & k) & Radek("B", 4 + k Mod 6, "5=" & q, "7=" & q, "8=" & q, "30=0")
+            Dim c = (100 - 10 * k).ToString()
+            If k <= 10 Then vs &= Radek("C", 4 + k Mod 6, "5=" & c, "7=" & c, "8=" & c)
         Next
         Dim rows = Statg("5=YY" & New String("N"c, 13), "grafprf", "prfvscas", vs, "prfjevhlg", "B;55" & vbLf)
         Assert.Contains("PQ;B;L;MQP;5,000;5%;139,800;Q5%", rows)
+        Assert.Contains("PQ;C;L;MQP;5,000;5%;91,800;Q5%", rows)
         Assert.Contains("PQ;B;L;Qa;5,000;5%;55,000;Qa", rows)
         Assert.DoesNotContain(rows, Function(r) r.StartsWith("PQ;A;L;"))
     End Sub

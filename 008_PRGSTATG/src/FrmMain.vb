@@ -100,8 +100,9 @@ Partial Public Class FrmMain
                         ' 0.4) * 100. For p = 100 and bv = 5, Qj = 5.32, so rank 6 matches.
                         Qj = (bv * (p + 0.4)) / 100 + 0.3
                         ' Qo > 1 is required because the interpolation reads the previous record,
-                        ' i + j - 1.
-                        If Qo >= Qj And Qo < Qj + 1 And Qo > 1 Then
+                        ' i + j - 1. A step whose Qj is below 1 (a group of fewer than about
+                        ' fourteen records) is taken from ranks 1 and 2.
+                        If Qo >= Qj And (Qo < Qj + 1 Or Qo = 2) And Qo > 1 Then
                             plprol = (((Qo - 1) - 0.3) / (p + 0.4)) * 100
                             predrj = ((Qo - 0.3) / (p + 0.4)) * 100
                             Q2vod0 = prfvscas(ovl, i + j - 1)
