@@ -29,6 +29,13 @@ Public Class DlltoolsTests
         ClassIO.zapsatSoubor(t, out, True, ";", "3", "", Nothing)
         Assert.Equal({"ID;DATUM;HODNOTA;CHYBI", "A;01.02.2020;1,5;", "B;03.04.2021;2,25;", "D;;;", "1,5;A", "2,25;B", ";D"}, File.ReadAllLines(out))
         Assert.Equal(6, ClassIO.pocetZaznamu(out))
+
+        ' A MID file has no header: its one line is its one row.
+        Dim mid = Path.Combine(Path.GetDirectoryName(f), "body.mid")
+        File.WriteAllText(mid, "A" & vbTab & "x" & vbLf)
+        t = ClassIO.nacistSoubor(mid, "", "C", ";", -1, Nothing)
+        Assert.Equal(0, UBound(t, 2))
+        Assert.Equal("A", t(0, 0))
     End Sub
 
     <Fact>

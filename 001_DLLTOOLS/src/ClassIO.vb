@@ -220,7 +220,7 @@ chyba:
             soubor = FreeFile()
             FileOpen(soubor, nazevsouboru, OpenMode.Input)
             ' This counting pass always drops the first line, so radky is the last data row index:
-            ' a TXT file with a header and 3 data lines gives 2.
+            ' a TXT file with a header and 3 data lines gives 2, and a MID file of one line -1.
             pom = LineInput(soubor)
             radky = -1
 
@@ -231,7 +231,7 @@ chyba:
             FileClose(soubor)
 
             'nactem radky
-            If radky = -1 Then
+            If radky = -1 And typ <> "MID" Then
                 POOLE = New Object(pocet, -1) {}
             Else
                 If radky > -1 And filtr = "R1" Then
