@@ -83,15 +83,20 @@ Public Class NstloadrTests
     End Sub
 
     ''' <summary>Upload drops and makes the table and inserts the rows, an afternoon time among them;
-    ''' download selects them into a task file with its header.</summary>
+    ''' download selects them into a task file with its header. A second upload takes two of the columns.</summary>
     <Fact>
     Public Sub DatabaseStorageUploadThenDownload()
         Dim root = ""
         Dim app = Setup("CODE#D1#U#STD#Databáze##T_#" & vbLf & "DATA#D1#U#STD#VUD#" & Db & "#replace table into VUD (ID,NAZEV,HODNOTA,DATUM) (ID,NAZEV,HODNOTA,DATUM)" & vbLf &
-                        "CODE#D1#D#STD#Databáze##T_#" & vbLf & "DATA#D1#D#STD#VUD#" & Db & "#select * from VUD" & vbLf, root)
+                        "DATA#D1#U#STD#VUD#" & Db & "#replace table into VUDD (ID,DATUM) (ID,DATUM)" & vbLf &
+                        "CODE#D1#D#STD#Databáze##T_#" & vbLf & "DATA#D1#D#STD#VUD#" & Db & "#select * from VUD" & vbLf &
+                        "CODE#D2#D#STD#Databáze##T_#" & vbLf & "DATA#D2#D#STD#VUD#" & Db & "#select ID,DATUM from VUDD" & vbLf, root)
         Transfer(app, Path.Combine(root, "T1"), "D1", "U")
         Transfer(app, Path.Combine(root, "T2"), "D1", "D")
         Assert.Equal(Vud, File.ReadAllText(Path.Combine(root, "T2", "vud.txt")).Replace(vbCrLf, vbLf))
+        ' DATUM stands fourth in the file's header, beyond the two listed columns.
+        Transfer(app, Path.Combine(root, "T2"), "D2", "D")
+        Assert.Equal("ID;DATUM" & vbLf & "A;01.02.2020 13:45:00" & vbLf & "B;" & vbLf, File.ReadAllText(Path.Combine(root, "T2", "vud.txt")).Replace(vbCrLf, vbLf))
     End Sub
 
     ''' <summary>FrmParams: add, duplicate, delete and edit (FrmEdit) a storage, each rewriting the .ldf.</summary>

@@ -1008,10 +1008,10 @@ serror:
 
                     varr = Split(LineInput(1), odd)
 
-                    ' Resizes the split row to one slot per listed source column, so a short line
-                    ' gets empty trailing cells and is written as nulls instead of raising an
-                    ' index error.
-                    ReDim Preserve varr(UBound(dotazka))
+                    ' Resizes the split row to one slot per header column, so a short line gets
+                    ' empty trailing cells and is written as nulls instead of raising an index
+                    ' error.
+                    ReDim Preserve varr(UBound(varrhead))
 
                     ctabpole = ""
 
